@@ -316,7 +316,7 @@ Module mdlLorbeto
                 If Not strCommand = "" Then
                     MsgBox("X2 Not Active,Please do activation.", MsgBoxStyle.Critical)
                 End If
-                frmActivate.Show()
+                Application.Run(frmActivate)
                 Exit Sub
             End If
 
@@ -341,7 +341,7 @@ Module mdlLorbeto
             If Len(strCommand) > 0 Then
                 cmd.RunEXT(strCommand)
             Else
-                frmLogin.Show()
+                Application.Run(frmLogin)
             End If
 
 
@@ -1818,8 +1818,8 @@ Module mdlLorbeto
         On Error Resume Next
         Dim timer1 As Double
 
-        timer1 = Timer
-        Do While Timer - timer1 < Detik
+        timer1 = DateAndTime.Timer
+        Do While DateAndTime.Timer - timer1 < Detik
             Application.DoEvents()
         Loop
     End Sub

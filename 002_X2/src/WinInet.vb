@@ -1,0 +1,5 @@
+''' <summary>
+''' Internet connection helper; frmConnection only creates it.
+''' </summary>
+Public Class WinInet
+End Class
