@@ -1,0 +1,98 @@
+''' <summary>
+''' A fresh X2 app folder for each test: XData.ext made from XData.sql and an empty errlog, with
+''' X2's appPath and connection pointed at it. Message boxes are answered from a timer.
+''' </summary>
+Module TestApp
+    Public ReadOnly TestBin As String = AppDomain.CurrentDomain.BaseDirectory
+
+    Public Function NewAppFolder() As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "x2test", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strFolder)
+        Run("sqlite3", """" & Path.Combine(strFolder, "XData.ext") & """ "".read " & Path.Combine(TestBin, "XData.sql") & """", strFolder)
+        File.WriteAllText(Path.Combine(strFolder, "errlog"), "")
+        closeConn()
+        appPath = strFolder
+        conn = Activator.CreateInstance(conn.GetType(), "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFolder & "\XData.ext")
+        Return strFolder
+    End Function
+
+    ''' <summary>The rows and settings that offline activation leaves: XSetting, XModule, flg "0".</summary>
+    Public Sub Activate(ByVal strEdinumber As String, Optional ByVal strServer As String = "127.0.0.1:1")
+        Sql("INSERT INTO XSetting (edinumber, edipassword, daysdelete, connection_type, server_name, port_number) VALUES (?, 'PASSWORD', '3', 1, ?, '')", strEdinumber, strServer)
+        Sql("INSERT INTO XModule (edinumber, company, cmpaddress, contactperson) VALUES (?, 'Test Company', 'Jakarta', 'Tester')", strEdinumber)
+        SaveSetting("X2", strEdinumber, "ul", "1234567890")
+        SaveSetting("X2", strEdinumber, "flg", "0")
+        myEdinumber = strEdinumber
+        myUsername = "admin"
+    End Sub
+
+    Public Sub Sql(ByVal strSql As String, ByVal ParamArray values() As Object)
+        Scalar(strSql, values)
+    End Sub
+
+    ''' <summary>Reads or writes the app folder's database directly, beside X2's own connection.</summary>
+    Public Function Scalar(ByVal strSql As String, ByVal ParamArray values() As Object) As Object
+        Using objConn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(appPath, "XData.ext"))
+            objConn.Open()
+            Dim objCmd As New Mono.Data.Sqlite.SqliteCommand(strSql, objConn)
+            For Each value As Object In values
+                objCmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = value})
+            Next
+            Return objCmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Public Function Run(ByVal strExe As String, ByVal strArgs As String, ByVal strFolder As String, Optional ByVal intWaitMs As Integer = 60000) As String
+        Dim objInfo As New ProcessStartInfo(strExe, strArgs)
+        objInfo.WorkingDirectory = strFolder
+        objInfo.UseShellExecute = False
+        objInfo.RedirectStandardOutput = True
+        objInfo.RedirectStandardError = True
+        Dim objProc As Process = Process.Start(objInfo)
+        Dim strOut As String = objProc.StandardOutput.ReadToEnd() & objProc.StandardError.ReadToEnd()
+        If Not objProc.WaitForExit(intWaitMs) Then objProc.Kill()
+        Return strOut
+    End Function
+
+    ''' <summary>Copies the programs of the test folder into an app folder, for a child process.</summary>
+    Public Sub CopyPrograms(ByVal strFolder As String)
+        For Each strFile As String In Directory.GetFiles(TestBin)
+            If Not strFile.EndsWith(".sql") Then File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)), True)
+        Next
+    End Sub
+
+    ''' <summary>Runs cmd.RunEXT with the arguments in a child process started in the app folder.</summary>
+    Public Function RunExt(ByVal strFolder As String, ByVal strArgs As String) As String
+        CopyPrograms(strFolder)
+        Return Run("mono", "X2.Launcher.exe RUNEXT " & strArgs, strFolder)
+    End Function
+
+    ''' <summary>
+    ''' Answers every message box that opens while it is in force with the given result and keeps
+    ''' their texts.
+    ''' </summary>
+    Public Class MsgBoxAnswer
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private WithEvents tmrAnswer As New Timer With {.Interval = 50}
+        Private ReadOnly m_Result As DialogResult
+
+        Public Sub New(Optional ByVal answer As DialogResult = DialogResult.OK)
+            m_Result = answer
+            tmrAnswer.Start()
+        End Sub
+
+        Private Sub tmrAnswer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrAnswer.Tick
+            For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If frmOpen.GetType().Name = "MessageBoxForm" Then
+                    Texts.Add(CStr(frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmOpen)))
+                    frmOpen.DialogResult = m_Result
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrAnswer.Stop()
+        End Sub
+    End Class
+End Module
