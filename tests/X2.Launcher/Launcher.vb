@@ -2,10 +2,21 @@
 ' end with End. It runs in a copy of the app folder, so StartupPath is that folder.
 Module Launcher
 
+    ''' <summary>
+    ''' RUNEXT args: cmd.RunEXT with the rest of the command line. Else the routines of cmd that
+    ''' RunEXT's commands call behind its online-activation gate, each as a name and its arguments,
+    ''' several separated by ";". Message boxes are answered with OK and written to the console.
+    ''' </summary>
     Sub Main(ByVal args() As String)
-        Select Case args(0)
-            Case "RUNEXT"
-                cmd.RunEXT(Join(args.Skip(1).ToArray(), " "))
-        End Select
+        Dim answer As New MsgBoxAnswer
+        If args(0) = "RUNEXT" Then
+            cmd.RunEXT(Join(args.Skip(1).ToArray(), " "))
+        Else
+            For Each strCall As String In Split(Join(args, vbLf), vbLf & ";" & vbLf)
+                Dim strArgs() As String = Split(strCall, vbLf)
+                Dim method As MethodInfo = GetType(cmd).GetMethod(strArgs(0), BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+                method.Invoke(Nothing, method.GetParameters().Select(Function(p) Convert.ChangeType(strArgs(p.Position + 1), p.ParameterType)).ToArray())
+            Next
+        End If
     End Sub
 End Module
