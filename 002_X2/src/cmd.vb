@@ -236,7 +236,7 @@ Module cmd
                                             AddQueued(strFiletype:=sFileType, strFilename:=sEDIFile, strLocalname:=sEDIName, strAPRF:=strAPRF, strDocument:=sDocument, strStatus:=strStatusFile, strLOG:=strLOGFile, strDelimeter:=strDelimeter, strSnrf:=strSNRF)
                                         End If
 
-                                        sEDIFile = Dir(GetShortFileName(Mid(sFilename, 1, InStrRev(sFilename, "\"))) & sFilename, vbNormal)
+                                        sEDIFile = Dir()
 
                                     End While
 
