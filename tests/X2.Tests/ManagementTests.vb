@@ -1,0 +1,110 @@
+''' <summary>
+''' The management screens (partners, users, certificates, log, events, outbound/sent/received
+''' lists) driven through their own handlers on data the test makes.
+''' </summary>
+Public Class ManagementTests
+
+    ''' <summary>
+    ''' Runs an action on the modal dialog of type T once it is shown, then closes it if still
+    ''' open. Dispose rethrows what failed inside, or fails if the dialog never showed.
+    ''' </summary>
+    Private Class OnDialog(Of T As Form)
+        Implements IDisposable
+        Private WithEvents tmrWait As New Timer With {.Interval = 50}
+        Private ReadOnly m_Action As Action(Of T)
+        Private m_Shown As Boolean
+        Private m_Error As Exception
+
+        Public Sub New(ByVal act As Action(Of T))
+            m_Action = act
+            tmrWait.Start()
+        End Sub
+
+        Private Sub tmrWait_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWait.Tick
+            Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+            If frm Is Nothing Then Exit Sub
+            tmrWait.Stop()
+            m_Shown = True
+            Try
+                m_Action(frm)
+            Catch ex As Exception
+                m_Error = ex
+            End Try
+            If frm.Visible Then frm.Close()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrWait.Stop()
+            If m_Error IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, m_Error)
+            Assert.True(m_Shown, GetType(T).Name & " was not shown")
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub PartnerAddRefusalsEditAndDelete()
+        NewAppFolder()
+        Activate("M8EDI01")
+        Dim frm As frmPartner = X2.My.MyProject.Forms.frmPartner
+        frm.Show()
+        Using dlg As New OnDialog(Of frmAddPartner)(
+            Sub(add)
+                Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                    add.cmdSave.PerformClick()
+                    add.cboNetwork.SelectedIndex = 0
+                    add.cmdSave.PerformClick()
+                    add.txtLocalname.Text = "M8 Partner"
+                    add.cmdSave.PerformClick()
+                    add.txtSNRF.Text = "M8SNRF"
+                    add.cmdSave.PerformClick()
+                    add.txtEdinumber.Text = "m8edi02"
+                    add.cmdSave.PerformClick()
+                    Assert.Equal({"You must specify your network name.", "You must enter localname.", "You must enter SNRF.", "You must enter EDINUMBER.", "Are you sure want to save this partner detail ?"}, answer.Texts)
+                End Using
+            End Sub)
+            frm.cmdAddP.PerformClick()
+        End Using
+        Assert.Equal("M8 PARTNER", Scalar("SELECT localname FROM XPartner WHERE edinumber = 'M8EDI02'"))
+        Assert.Equal("M8EDI02", frm.lvPartner.Items(0).SubItems(1).Text)
+
+        Using dlg As New OnDialog(Of frmAddPartner)(
+            Sub(add)
+                add.cboNetwork.SelectedIndex = 0
+                add.txtLocalname.Text = "M8 Other"
+                add.txtSNRF.Text = "X"
+                add.txtEdinumber.Text = "M8EDI02"
+                Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                    add.cmdSave.PerformClick()
+                    Assert.Equal("This partner already exist.", answer.Texts.Last())
+                End Using
+            End Sub)
+            frm.cmdAddP.PerformClick()
+        End Using
+
+        frm.lvPartner.Items(0).Selected = True
+        Using dlg As New OnDialog(Of frmAddPartner)(
+            Sub(add)
+                Assert.False(add.txtEdinumber.Enabled)
+                add.txtEmail.Text = "m8@example.com"
+                Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                    add.cmdSave.PerformClick()
+                End Using
+            End Sub)
+            frm.cmdEditP.PerformClick()
+        End Using
+        Assert.Equal("m8@example.com", Scalar("SELECT email FROM XPartner WHERE edinumber = 'M8EDI02'"))
+        Assert.Equal(1L, Scalar("SELECT count(*) FROM XPartner"))
+
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('M8EDI02', 'BINARY', 'Non EDI Document', 'S')")
+        frm.lvPartner.Items(0).Selected = True
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdDeleteP.PerformClick()
+            Assert.Equal("Cannot delete partner has relationship detail.", answer.Texts.Last())
+            Assert.Equal(1L, Scalar("SELECT count(*) FROM XPartner"))
+            Sql("DELETE FROM XRelationship")
+            frm.lvPartner.Items(0).Selected = True
+            frm.cmdDeleteP.PerformClick()
+        End Using
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XPartner"))
+        frm.Close()
+    End Sub
+End Class
