@@ -107,4 +107,57 @@ Public Class ManagementTests
         Assert.Equal(0L, Scalar("SELECT count(*) FROM XPartner"))
         frm.Close()
     End Sub
+    <Fact>
+    Public Sub RelationshipAddEditAndDelete()
+        NewAppFolder()
+        Activate("M8EDI01")
+        Sql("INSERT INTO XPartner (edinumber, localname, network, snrf) VALUES ('M8EDI03', 'M8 REL', 'Leased line', 'M8S')")
+        Dim frm As frmPartner = X2.My.MyProject.Forms.frmPartner
+        frm.Show()
+        For Each strProcess As String In {"pre.sh", "again.sh"}
+            Using dlg As New OnDialog(Of frmAddRelationship)(
+                Sub(rel)
+                    Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                        rel.cmdSave.PerformClick()
+                        rel.cboDocument.SelectedIndex = 0
+                        rel.cmdSave.PerformClick()
+                        rel.cboDirection.SelectedIndex = 0
+                        rel.txtProcess.Text = strProcess
+                        rel.cmdSave.PerformClick()
+                        Assert.Equal({"You must select the Document Name.", "You must specify direction of relationship.", "Are you sure want to save this relationship ?"}, answer.Texts.Take(3))
+                        If strProcess = "again.sh" Then Assert.Equal("This relationship detail already exist.", answer.Texts.Last())
+                    End Using
+                End Sub)
+                frm.cmdAddR.PerformClick()
+            End Using
+        Next
+        Assert.Equal("BINARY|Send", frm.lvRelationship.Items(0).SubItems(1).Text & "|" & frm.lvRelationship.Items(0).SubItems(2).Text)
+        Assert.Equal("pre.sh|Pending", Scalar("SELECT prepost || '|' || status FROM XRelationship WHERE edinumber = 'M8EDI03' AND aprf = 'BINARY' AND direction = 'S'"))
+
+        frm.lvRelationship.Items(0).Selected = True
+        Using dlg As New OnDialog(Of frmAddRelationship)(
+            Sub(rel)
+                Assert.Equal("pre.sh", rel.txtProcess.Text)
+                rel.txtProcess.Text = "post.sh"
+                Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                    rel.cmdSave.PerformClick()
+                End Using
+            End Sub)
+            frm.cmdEditR.PerformClick()
+        End Using
+        Assert.Equal("post.sh", Scalar("SELECT prepost FROM XRelationship"))
+
+        Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status) VALUES ('M8EDI03', 'BINARY', '1', 'O', 'Queued')")
+        frm.lvRelationship.Items(0).Selected = True
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdDeleteR.PerformClick()
+            Assert.Equal("Cannot delete relationship (M8 REL-M8EDI03) has transaction document.", answer.Texts.Last())
+            Sql("DELETE FROM XTransaction")
+            frm.lvRelationship.Items(0).Selected = True
+            frm.cmdDeleteR.PerformClick()
+        End Using
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XRelationship"))
+        Assert.Equal(0, frm.lvRelationship.Items.Count)
+        frm.Close()
+    End Sub
 End Class
