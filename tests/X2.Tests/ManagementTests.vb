@@ -40,6 +40,11 @@ Public Class ManagementTests
         End Sub
     End Class
 
+    ''' <summary>Raises a control's event (e.g. OnDoubleClick) so the form's own handler runs.</summary>
+    Private Shared Sub Raise(ByVal ctl As Control, ByVal strOn As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(strOn, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e})
+    End Sub
+
     <Fact>
     Public Sub PartnerAddRefusalsEditAndDelete()
         NewAppFolder()
@@ -158,6 +163,54 @@ Public Class ManagementTests
         End Using
         Assert.Equal(0L, Scalar("SELECT count(*) FROM XRelationship"))
         Assert.Equal(0, frm.lvRelationship.Items.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UserAddUpdateDeleteAndRightsGateMenusAtLogin()
+        NewAppFolder()
+        Activate("M8EDI01")
+        Dim frm As New frmUser
+        frm.Show()
+        Dim lvUser As ListView = frm.Controls.Find("lvUser", True)(0)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdSave.PerformClick()
+            frm.txtUsername.Text = "m8user"
+            frm.cmdSave.PerformClick()
+            Assert.Equal({"You must specify username.", "You must specify password."}, answer.Texts)
+            frm.txtPassword.Text = "pw1"
+            frm.chkSent.Checked = True
+            frm.chkEvent.Checked = True
+            frm.cmdSave.PerformClick()
+            frm.txtPassword.Text = "pw2"
+            frm.chkOutbound.Checked = True
+            frm.cmdSave.PerformClick()
+        End Using
+        Assert.Equal("pw2|1|1|0|1", Scalar("SELECT cpassword || '|' || outbound || '|' || sent || '|' || received || '|' || event FROM XUser WHERE cusername = 'm8user'"))
+        Dim itm As ListViewItem = lvUser.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "m8user")
+        itm.Selected = True
+        Raise(lvUser, "OnMouseClick", click)
+        Assert.True(frm.chkOutbound.Checked And frm.chkSent.Checked And frm.chkEvent.Checked)
+        Assert.False(frm.chkReceived.Checked Or frm.chkPartner.Checked Or frm.chkDocument.Checked Or frm.chkUser.Checked Or frm.chkImmediate.Checked Or frm.chkScheduller.Checked Or frm.chkNetwork.Checked)
+
+        Dim login As New frmLogin
+        login.Show()
+        login.txtUsername.Text = "m8user"
+        login.txtPassword.Text = "pw2"
+        login.cmdOK.PerformClick()
+        Dim main As mdiMain = X2.My.MyProject.Forms.mdiMain
+        Assert.True(main.mnuOutbound.Enabled And main.mnuSent.Enabled And main.mnuEventMgt.Enabled)
+        Assert.False(main.mnuReceived.Enabled Or main.mnuPartner.Enabled Or main.mnuUser.Enabled Or main.mnuNetConfiguration.Enabled)
+        main.Hide()
+
+        itm = lvUser.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "m8user")
+        itm.Selected = True
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            Raise(lvUser, "OnMouseDoubleClick", click)
+        End Using
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XUser WHERE cusername = 'm8user'"))
+        Assert.Equal({"admin"}, lvUser.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         frm.Close()
     End Sub
 End Class
