@@ -108,15 +108,16 @@ Public Class frmAddPartner
             ' usecert is compared as text, so only a stored value rendering as "1" counts as
             ' ticked.
             If objDataReader.Item("usecert").ToString() = "1" Then
+                Dim strCername As String = objDataReader.Item("cername").ToString()
                 CBUseCertificate.Checked = True
 
                 ' The certificate list is refilled from XCer before the saved name is applied, so
                 ' the stored cername replaces the first-certificate default that shoCer selects.
                 cbcer.Items.Clear()
-                ' shoCer opens and closes the shared connection itself, so this reader's
-                ' connection state depends on what openConn and closeConn do with a nested call.
+                ' shoCer opens and closes the shared connection itself, which closes this reader,
+                ' so the stored name was read before.
                 shoCer()
-                cbcer.Text = objDataReader.Item("cername").ToString()
+                cbcer.Text = strCername
             Else
                 CBUseCertificate.Checked = False
                 cbcer.Items.Clear()

@@ -213,4 +213,100 @@ Public Class ManagementTests
         Assert.Equal({"admin"}, lvUser.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub CertificateAddViewPartnerUseAndDelete()
+        Dim strApp As String = NewAppFolder()
+        Activate("M8EDI01")
+        ' frmaddcertificate copies into StartupPath\cer (the test host's folder), the readers take
+        ' appPath\cer: here both are one folder.
+        Dim strCer As String = Path.Combine(Application.StartupPath, "cer")
+        Directory.CreateDirectory(strCer)
+        Run("ln", "-s """ & strCer & """ cer", strApp)
+        Dim strName As String = "M8" & Guid.NewGuid().ToString("N")
+        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 365 -subj ""/C=ID/O=M8 Org/CN=M8 Test""", strApp)
+        Run("openssl", "x509 -in c.pem -outform DER -out " & strName & ".cer", strApp)
+        Run("openssl", "pkcs12 -export -legacy -in c.pem -inkey k.pem -passout pass:secret -out " & strName & ".pfx", strApp)
+        Dim frm As frmCertificate = X2.My.MyProject.Forms.frmCertificate
+        frm.Show()
+        Try
+            Using dlg As New OnDialog(Of frmaddcertificate)(
+                Sub(add)
+                    Using answer As New MsgBoxAnswer
+                        add.cmdSave.PerformClick()
+                        add.FILENAME = Path.Combine(strApp, strName & ".pfx")
+                        add.txtfilenameCer.Text = add.FILENAME
+                        add.cmdSave.PerformClick()
+                        add.txtCername.Text = "M8PFX"
+                        add.txtCerPassword.Text = "wrong"
+                        add.cmdSave.PerformClick()
+                        Assert.Equal({"Please browse a certificate", "Please fill certificate name", "Password not valid"}, answer.Texts)
+                        add.txtCerPassword.Text = "secret"
+                        add.cmdSave.PerformClick()
+                    End Using
+                End Sub)
+                frm.cmdAdd.PerformClick()
+            End Using
+            Using dlg As New OnDialog(Of frmaddcertificate)(
+                Sub(add)
+                    add.FILENAME = Path.Combine(strApp, strName & ".cer")
+                    add.txtfilenameCer.Text = add.FILENAME
+                    add.txtCername.Text = "M8CER"
+                    add.cmdSave.PerformClick()
+                End Sub)
+                frm.cmdAdd.PerformClick()
+            End Using
+            Dim strValid As String = Format(Date.Now, "dd-MM-yyyy") & "|" & Format(Date.Now.AddDays(365), "dd-MM-yyyy")
+            Assert.Equal(strName & ".pfx|secret|" & strValid & "|1", Scalar("SELECT filenamex || '|' || passwordx || '|' || validfrom || '|' || validto || '|' || flagprivate FROM XCer WHERE namecertificate = 'M8PFX'"))
+            Assert.Equal(strName & ".cer||" & strValid & "|0", Scalar("SELECT filenamex || '|' || passwordx || '|' || validfrom || '|' || validto || '|' || flagprivate FROM XCer WHERE namecertificate = 'M8CER'"))
+            Assert.True(File.Exists(Path.Combine(strCer, strName & ".pfx")) And File.Exists(Path.Combine(strCer, strName & ".cer")))
+            Assert.Equal({"M8CER", "M8PFX"}, frm.lvcert.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+
+            For Each itm As ListViewItem In frm.lvcert.Items
+                itm.Selected = True
+                Using dlg As New OnDialog(Of frmCertDetail)(
+                    Sub(detail) Assert.Contains("Country=ID" & vbCrLf & "State=" & vbCrLf & "Location=" & vbCrLf & "Okula=M8 Org" & vbCrLf & "Division=" & vbCrLf & "Company Name =M8 Test" & vbCrLf & "Email=" & vbCrLf & "Version   :3", detail.rtbInfo.Text))
+                    frm.cmdView.PerformClick()
+                End Using
+                itm.Selected = False
+            Next
+
+            ' A partner using the second certificate keeps it through an edit.
+            cerconfig = "M8PFX"
+            Sql("INSERT INTO XPartner (edinumber, localname, network, snrf, usecert, cername) VALUES ('M8EDI04', 'M8 CERT', 'Leased line', 'M8S', '1', 'M8CER')")
+            Dim frmP As frmPartner = X2.My.MyProject.Forms.frmPartner
+            frmP.Show()
+            Using dlg As New OnDialog(Of frmAddPartner)(
+                Sub(add)
+                    Assert.True(add.CBUseCertificate.Checked)
+                    Assert.Equal("M8CER", add.cbcer.Text)
+                    Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                        add.cmdSave.PerformClick()
+                    End Using
+                End Sub)
+                frmP.cmdEditP.PerformClick()
+            End Using
+            frmP.Close()
+            Assert.Equal("1|M8CER", Scalar("SELECT usecert || '|' || cername FROM XPartner"))
+
+            Using answer As New MsgBoxAnswer(DialogResult.Yes)
+                frm.lvcert.Items(0).Selected = True
+                frm.cmdDelete.PerformClick()
+                frm.lvcert.Items(1).Selected = True
+                frm.cmdDelete.PerformClick()
+                Assert.Equal({"This certificate is being used for partner", "This certificate is being used in X2M8EDI01"}, answer.Texts.Where(Function(t) t.StartsWith("This")))
+                Assert.Equal(2L, Scalar("SELECT count(*) FROM XCer"))
+                Sql("DELETE FROM XPartner")
+                frm.lvcert.Items(0).Selected = True
+                frm.cmdDelete.PerformClick()
+            End Using
+            Assert.Equal("M8PFX", Scalar("SELECT group_concat(namecertificate) FROM XCer"))
+        Finally
+            cerconfig = ""
+            frm.Close()
+            For Each strFile As String In Directory.GetFiles(strCer, strName & ".*")
+                File.Delete(strFile)
+            Next
+        End Try
+    End Sub
 End Class
