@@ -42,8 +42,7 @@ Public Class frmEvent
             optRun(0).Checked = False
             optRun(1).Checked = False
             txtDate.Enabled = True
-            ' Dropping the mask lets the box be reset as plain text; the masks are put back after
-            ' the If block.
+            ' Dropping the mask lets the box be reset as plain text; the masks are put back below.
             txtDate.Mask = ""
             Dim ctr As Integer
             For ctr = 0 To 6
@@ -53,12 +52,12 @@ Public Class frmEvent
             txtStart.Mask = ""
             txtStop.Mask = ""
             txtInterval.Text = ""
+            ' Reapplied only here: setting a mask empties the box, so the rows path keeps the
+            ' fields as they are.
+            txtDate.Mask = "##-##-##"
+            txtStart.Mask = "##:##"
+            txtStop.Mask = "##:##"
         End If
-        ' Reapplied on both paths, so the date and time boxes always leave this method with their
-        ' masks on.
-        txtDate.Mask = "##-##-##"
-        txtStart.Mask = "##:##"
-        txtStop.Mask = "##:##"
 
         objDataReader.Close()
         objCommand.Dispose()
@@ -85,8 +84,8 @@ Public Class frmEvent
         txtDescription.Text = ""
         optRun(0).Checked = False
         optRun(1).Checked = False
-        ' Masks are removed before the stored values are assigned so the text goes in as is, and
-        ' are restored at the end.
+        ' Removing and putting back the masks empties the boxes; the stored values are assigned
+        ' after, into the masked boxes.
         txtDate.Mask = ""
         txtDate.Text = ""
         txtDate.Enabled = True
@@ -97,6 +96,9 @@ Public Class frmEvent
         txtStart.Mask = ""
         txtStop.Mask = ""
         txtInterval.Text = ""
+        txtDate.Mask = "##-##-##"
+        txtStart.Mask = "##:##"
+        txtStop.Mask = "##:##"
         If objDataReader.HasRows = True Then
             objDataReader.Read()
 
@@ -138,9 +140,6 @@ Public Class frmEvent
             End If
 
         End If
-        txtDate.Mask = "##-##-##"
-        txtStart.Mask = "##:##"
-        txtStop.Mask = "##:##"
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click

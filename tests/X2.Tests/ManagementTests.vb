@@ -309,4 +309,84 @@ Public Class ManagementTests
             Next
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ActivityLogListsNewestFirstShowsDetailAndClears()
+        NewAppFolder()
+        Activate("M8EDI01")
+        Sql("INSERT INTO XLog VALUES ('20240101', '10000000', 'old', ''), ('20240102', '09000000', 'new', 'line 1' || char(13, 10) || 'line 2'), ('20240101', '11000000', 'middle', '')")
+        Dim frm As New frmLog
+        frm.Show()
+        Assert.Equal({"new", "middle", "old"}, frm.lvLog.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
+        Assert.Equal("line 1 line 2", frm.lvLog.Items(0).SubItems(3).Text)
+        frm.lvLog.Items(0).Selected = True
+        Using dlg As New OnDialog(Of frminfo2)(
+            Sub(info) Assert.Equal("Activity Log Detail|line 1" & vbCrLf & "line 2", info.Text & "|" & info.rtbInfo.Text))
+            Raise(frm.lvLog, "OnDoubleClick", EventArgs.Empty)
+        End Using
+        Using answer As New MsgBoxAnswer
+            frm.Button1.PerformClick()
+            Assert.Equal({"Delete log complete."}, answer.Texts)
+        End Using
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XLog"))
+        Assert.Equal(0, frm.lvLog.Items.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EventAddByDateAndWeekDaysUpdateAndDelete()
+        NewAppFolder()
+        Activate("M8EDI01")
+        Dim frm As New frmEvent
+        frm.Show()
+        Dim strYear As String = Format(Date.Now, "yy")
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdSave.PerformClick()
+            frm.txtName.Text = "M8 by date"
+            frm.cmdSave.PerformClick()
+            frm.txtDescription.Text = "once"
+            frm.cmdSave.PerformClick()
+            frm.txtStart.Text = "08:00"
+            frm.txtStop.Text = "17:30"
+            frm.cmdSave.PerformClick()
+            frm.txtInterval.Text = "15"
+            frm.cmdSave.PerformClick()
+            frm.txtDate.Text = "15-13-" & strYear
+            frm.cmdSave.PerformClick()
+            frm.txtDate.Text = "15-06-" & strYear
+            frm.cmdSave.PerformClick()
+            Assert.Equal({"You must enter event name.", "You must enter event description.", "You must enter event interval.", "Invalid Year ", "Invalid Month", "Are you sure want to save this event ?"}, answer.Texts.Distinct())
+
+            frm.txtName.Text = "M8 by day"
+            frm.optRunOn_1.Checked = True
+            frm.cmdSave.PerformClick()
+            Assert.Equal("You must select the day first.", answer.Texts.Last())
+            frm.chkDay_1.Checked = True
+            frm.chkDay_5.Checked = True
+            frm.cmdSave.PerformClick()
+        End Using
+        Assert.Equal("0|15-06-" & strYear & "|08:00|17:30|15|once", Scalar("SELECT event_type || '|' || event_day || '|' || start_time || '|' || end_time || '|' || event_interval || '|' || event_desc FROM XEvent WHERE event_name = 'M8 by date'"))
+        Assert.Equal("1|0100010", Scalar("SELECT event_type || '|' || event_day FROM XEvent WHERE event_name = 'M8 by day'"))
+        Assert.Equal({"M8 by date", "M8 by day"}, frm.lvEvents.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+        frm.lvEvents.Items(1).Selected = True
+        Raise(frm.lvEvents, "OnClick", EventArgs.Empty)
+        Assert.True(frm.optRunOn_1.Checked And frm.chkDay_1.Checked And frm.chkDay_5.Checked And Not frm.chkDay_0.Checked)
+        Assert.Equal("15", frm.txtInterval.Text)
+        frm.txtInterval.Text = "30"
+        frm.chkDay_0.Checked = True
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdSave.PerformClick()
+        End Using
+        Assert.Equal("1100010|30", Scalar("SELECT event_day || '|' || event_interval FROM XEvent WHERE event_name = 'M8 by day'"))
+        Assert.Equal(2L, Scalar("SELECT count(*) FROM XEvent"))
+
+        frm.lvEvents.Items(0).Selected = True
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            Raise(frm.lvEvents, "OnDoubleClick", EventArgs.Empty)
+        End Using
+        Assert.Equal("M8 by day", Scalar("SELECT group_concat(event_name) FROM XEvent"))
+        Assert.Equal({"M8 by day"}, frm.lvEvents.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        frm.Close()
+    End Sub
 End Class
