@@ -389,4 +389,112 @@ Public Class ManagementTests
         Assert.Equal({"M8 by day"}, frm.lvEvents.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         frm.Close()
     End Sub
+
+    ''' <summary>A partner with a relationship and two outbound, two sent and two received transactions.</summary>
+    Private Shared Function NewTransactions() As String
+        Dim strApp As String = NewAppFolder()
+        Activate("M8EDI01")
+        Sql("INSERT INTO XPartner (edinumber, localname, network, snrf) VALUES ('M8EDI05', 'M8 LIST', 'Leased line', 'M8S')")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('M8EDI05', 'BINARY', 'Non EDI Document', 'S')")
+        For Each strRow As String In {"O|M8O1|Queued", "O|M8O2|Deffered", "S|M8S1|Sent", "S|M8S2|Delivered", "R|M8R1|Received", "R|M8R2|Received"}
+            Dim arr() As String = strRow.Split("|"c)
+            Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status, filename, datetime1, datetime2, datetime5) VALUES ('M8EDI05', 'BINARY', ?, ?, ?, ?, '20240105:10203040', '20240106:11213141', '20240107:12223242')", arr(1), arr(0), arr(2), arr(1) & ".txt")
+        Next
+        Return strApp
+    End Function
+
+    Private Shared Sub SelectOnly(ByVal lv As ListView, ByVal strSnrf As String)
+        For Each itm As ListViewItem In lv.Items
+            itm.Selected = (itm.SubItems(3).Text = strSnrf)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OutboundChangeInformationAndDelete()
+        NewTransactions()
+        Dim frm As New frmOutbound
+        frm.Show()
+        Dim lv As ListView = frm.Controls.Find("lvOutbound", True)(0)
+        Assert.Equal({"M8 LIST|Non EDI Document|M8O1|05 Jan 2024|10:20:30:40|Queued", "M8 LIST|Non EDI Document|M8O2|05 Jan 2024|10:20:30:40|Deffered"},
+                     lv.Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Where(Function(s, n) n <> 2).Select(Function(s) s.Text))))
+        SelectOnly(lv, "M8O1")
+        frm.cmdChange.PerformClick()
+        SelectOnly(lv, "M8O2")
+        frm.cmdChange.PerformClick()
+        Assert.Equal("Deffered|Queued", Scalar("SELECT group_concat(status, '|') FROM (SELECT status FROM XTransaction WHERE trans_type = 'O' ORDER BY snrf)"))
+        SelectOnly(lv, "M8O1")
+        Using dlg As New OnDialog(Of frminfo2)(
+            Sub(info)
+                Assert.Equal("Outbound Transaction Detail", info.Text)
+                Assert.Contains("Trading Partner    = M8 LIST" & vbCrLf & "  EDI Number         = M8EDI05", info.rtbInfo.Text)
+                Assert.Contains("SNRF               = M8O1", info.rtbInfo.Text)
+                Assert.Contains("Status             = Deffered", info.rtbInfo.Text)
+            End Sub)
+            frm.cmdInformation.PerformClick()
+        End Using
+        For Each itm As ListViewItem In lv.Items
+            itm.Selected = True
+        Next
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdDelete.PerformClick()
+        End Using
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XTransaction WHERE trans_type = 'O'"))
+        Assert.Equal(4L, Scalar("SELECT count(*) FROM XTransaction"))
+        Assert.Equal(0, lv.Items.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SentResendDeleteInformationAndView()
+        Dim strApp As String = NewTransactions()
+        File.WriteAllText(Path.Combine(strApp, "M8S2.txt"), "UNA:+.? '" & vbLf & "UNB+M8'")
+        Dim frm As New frmSent
+        frm.Show()
+        Dim lv As ListView = frm.Controls.Find("lvSent", True)(0)
+        Assert.Equal(2, lv.Items.Count)
+        SelectOnly(lv, "M8S2")
+        Using dlg As New OnDialog(Of frminfo2)(
+            Sub(info)
+                Assert.Equal("Sending Transaction Detail", info.Text)
+                Assert.Contains("Sent Datetime      = 06 Jan 2024,11:21:31:41", info.rtbInfo.Text)
+            End Sub)
+            frm.cmdInformation.PerformClick()
+        End Using
+        Using dlg As New OnDialog(Of frmInfo)(Sub(info) Assert.Equal("UNA:+.? 'UNB+M8'", info.rtbInfo.Text))
+            frm.cmdView.PerformClick()
+        End Using
+        SelectOnly(lv, "M8S1")
+        frm.cmdResend.PerformClick()
+        Assert.Equal("O|Requeued", Scalar("SELECT trans_type || '|' || status FROM XTransaction WHERE snrf = 'M8S1'"))
+        Assert.Equal({"M8S2"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
+        SelectOnly(lv, "M8S2")
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdDelete.PerformClick()
+        End Using
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XTransaction WHERE trans_type = 'S'"))
+        Assert.Equal(0, lv.Items.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedInformationAndDelete()
+        NewTransactions()
+        Dim frm As New frmReceived
+        frm.Show()
+        Dim lv As ListView = frm.Controls.Find("lvReceived", True)(0)
+        SelectOnly(lv, "M8R2")
+        Using dlg As New OnDialog(Of frminfo2)(
+            Sub(info)
+                Assert.Equal("Receiving Transaction Detail", info.Text)
+                Assert.Contains("SNRF               = M8R2", info.rtbInfo.Text)
+            End Sub)
+            frm.cmdInformation.PerformClick()
+        End Using
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdDelete.PerformClick()
+        End Using
+        Assert.Equal("M8R1", Scalar("SELECT group_concat(snrf) FROM XTransaction WHERE trans_type = 'R'"))
+        Assert.Equal({"M8R1"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
+        frm.Close()
+    End Sub
 End Class
