@@ -497,4 +497,19 @@ Public Class ManagementTests
         Assert.Equal({"M8R1"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub ManualEntryHandsTheShippedFileToTheOpener()
+        ' The entry opens StartupPath\<manual>: in the test host that is the host's folder.
+        Dim strManual As String = "User Manual Aplikasi eXpert eXchange (X2).chm"
+        File.Copy(Path.Combine(TestBin, strManual), Path.Combine(Application.StartupPath, strManual), True)
+        Try
+            X2.My.MyProject.Forms.mdiMain.ManualToolStripMenuItem.PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Without a desktop opener (xdg-open) Mono tries to run the file itself.
+            Assert.NotEqual(2, ex.NativeErrorCode)
+        Finally
+            File.Delete(Path.Combine(Application.StartupPath, strManual))
+        End Try
+    End Sub
 End Class
