@@ -549,8 +549,8 @@ Module mdlCommunication
     End Function
 
     Private Function IsInsideFolder(ByVal strBase As String, ByVal strPath As String) As Boolean
-        Dim strFullBase As String = Path.GetFullPath(strBase).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
-        Return Path.GetFullPath(strPath).StartsWith(strFullBase, StringComparison.OrdinalIgnoreCase)
+        Dim strFullBase As String = Path.GetFullPath(strBase.Replace("\", Path.DirectorySeparatorChar)).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+        Return Path.GetFullPath(strPath.Replace("\", Path.DirectorySeparatorChar)).StartsWith(strFullBase, StringComparison.OrdinalIgnoreCase)
     End Function
 
     Public Function formattanggalwaktu(ByVal lgtime As String) As String
@@ -1154,8 +1154,6 @@ Module mdlCommunication
             objDataReader1.Close()
             objCommand.Dispose()
             closeConn()
-
-            objDataReader1 = objCommand.ExecuteReader()
 
         Catch ex As Exception
             writerorr("ERROR =>>" & ex.StackTrace & Environment.NewLine & " MESSAGE =>> " & ex.ToString)
