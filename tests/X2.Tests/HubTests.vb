@@ -83,4 +83,68 @@ Public Class HubTests
         Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
         Assert.Equal("Completed", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'S' AND snrf = 'SNRF1'"))
     End Sub
+
+    <Fact>
+    Public Sub UnknownEdinumberFailsLoginAndSendsNothing()
+        StartHub("H4EDI01")
+        NewApp("H4EDI09")
+        AddPartner("H4EDI01", "Alpha", "S")
+        Queue("H4EDI01", "Alpha", "SNRF1")
+        Assert.False(X2.My.MyProject.Forms.frmConnection.Connection())
+        Assert.Equal("Unauthorized user", Scalar("SELECT log_desc FROM XLog WHERE log_action = 'admin: Login Fail'"))
+        Assert.Equal("Pending", Scalar("SELECT status FROM XRelationship"))
+        Assert.Equal("Queued", Scalar("SELECT status FROM XTransaction"))
+    End Sub
+
+    <Fact>
+    Public Sub SendErrorsFromTheHubAndTheLocalRelationshipAreKeptOnTheRows()
+        StartHub("H4EDI01", "H4EDI02")
+        NewApp("H4EDI01")
+        AddPartner("H4EDI02", "Bravo", "S")
+        AddPartner("H4EDI03", "Charlie", "S")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction, status) VALUES ('H4EDI03', 'INVOIC', 'Invoice', 'S', 'Active')")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction, status) VALUES ('H4EDI02', 'INVOIC', 'Invoice', 'S', 'Active')")
+        Queue("H4EDI02", "Bravo", "SNRF1")
+        Queue("H4EDI03", "Charlie", "SNRF2")
+        Sql("UPDATE XTransaction SET aprf = 'INVOIC' WHERE snrf = 'SNRF2'")
+        Queue("H4EDI02", "Bravo", "SNRF3")
+        Sql("UPDATE XTransaction SET aprf = 'INVOIC' WHERE snrf = 'SNRF3'")
+        Queue("H4EDI03", "Charlie", "SNRF4")
+        Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
+        Assert.Equal("Delivered", Scalar("SELECT status FROM XTransaction WHERE snrf = 'SNRF1'"))
+        Assert.Equal("Trading partner does not exists", Scalar("SELECT error_msg FROM XTransaction WHERE snrf = 'SNRF2'"))
+        Assert.Equal("Business relationship will not permit transmission of the file", Scalar("SELECT error_msg FROM XTransaction WHERE snrf = 'SNRF3'"))
+        Assert.Equal("Partner relationship will not permit transmission of the file", Scalar("SELECT error_msg FROM XTransaction WHERE snrf = 'SNRF4'"))
+        Resend("Bravo", "ORDERS", "SNRF1", "Delivered")
+        Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
+        Assert.Equal("Duplicate File", Scalar("SELECT error_msg FROM XTransaction WHERE snrf = 'SNRF1'"))
+    End Sub
+
+    <Fact>
+    Public Sub RelationshipCodesFromTheHubSetTheStatus()
+        NewAppFolder()
+        Activate("H4EDI01")
+        For Each strAprf As String In New String() {"ORDERS", "INVOIC", "DESADV", "RECADV"}
+            Sql("INSERT INTO XRelationship (edinumber, aprf, direction, status) VALUES ('H4EDI02', ?, 'S', 'Pending')", strAprf)
+        Next
+        ParsingRelationship("H4EDI02,ORDERS,S,0,0")
+        ParsingRelationship("H4EDI02,INVOIC,S,1,0")
+        ParsingRelationship("H4EDI02,DESADV,S,9,0")
+        ParsingRelationship("H4EDI02,RECADV,S,5,0")
+        Assert.Equal("Active,Active/Bilateral,Errors,Pending", Scalar("SELECT group_concat(status) FROM XRelationship"))
+    End Sub
+
+    <Fact>
+    Public Sub PostboxCodesFromTheHubSetTheSentStatus()
+        NewAppFolder()
+        Activate("H4EDI01")
+        For Each strSnrf As String In New String() {"SNRF1", "SNRF2", "SNRF3"}
+            Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status) VALUES ('H4EDI02', 'ORDERS', ?, 'S', 'Delivered')", strSnrf)
+        Next
+        ParsingTransactions("1,H4EDI02,ORDERS,SNRF1,2026121811280000,0")
+        ParsingTransactions("2,H4EDI02,ORDERS,SNRF2,2026121811290000,1")
+        ParsingTransactions("3,H4EDI02,ORDERS,SNRF3,2026121811300000,7")
+        Assert.Equal("Delivered,Completed,Errors", Scalar("SELECT group_concat(status) FROM XTransaction"))
+        Assert.Equal("20261218:11290000", Scalar("SELECT datetime4 FROM XTransaction WHERE snrf = 'SNRF2'"))
+    End Sub
 End Class
