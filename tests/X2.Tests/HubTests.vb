@@ -147,4 +147,100 @@ Public Class HubTests
         Assert.Equal("Delivered,Completed,Errors", Scalar("SELECT group_concat(status) FROM XTransaction"))
         Assert.Equal("20261218:11290000", Scalar("SELECT datetime4 FROM XTransaction WHERE snrf = 'SNRF2'"))
     End Sub
+
+    <Fact>
+    Public Sub NetworkConfigurationSavesAndTestsTheConnection()
+        StartHub("H4EDI01")
+        NewApp("H4EDI01")
+        Sql("UPDATE XSetting SET server_name = '127.0.0.1:1'")
+        Dim frm As New frmConfiguration
+        frm.Show()
+        frm.txtServer.Text = strServer
+        frm.tbTimeout.Text = "60000"
+        frm.tbTryConnect.Text = "2"
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdSave.PerformClick()
+            Assert.Equal("Save network configuration successfull.", answer.Texts.Last())
+        End Using
+        Assert.Equal(strServer, Scalar("SELECT server_name FROM XSetting"))
+        Assert.Equal("60000", GetSetting("X2", "H4EDI01", "timeout"))
+        Assert.Equal("2", GetSetting("X2", "H4EDI01", "tryconnection"))
+        frm = New frmConfiguration
+        frm.Show()
+        Using answer As New MsgBoxAnswer
+            frm.CmdLisenceAgrement.PerformClick()
+            objHub.Kill()
+            objHub.WaitForExit()
+            frm.CmdLisenceAgrement.PerformClick()
+            Assert.Equal({"Connection Success.", "Connection Failed."}, answer.Texts)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AboutActivationIsRefusedAndUpdateCheckAnswers()
+        StartHub("H4EDI01")
+        NewApp("H4EDI01")
+        Dim frm As New frmabt
+        frm.Show()
+        Dim strHistory As String = Nothing
+        Using tmrClose As New Timer With {.Interval = 50}
+            AddHandler tmrClose.Tick, Sub()
+                                          If X2.My.MyProject.Forms.FrmHistoryUpdate.Visible Then
+                                              strHistory = X2.My.MyProject.Forms.FrmHistoryUpdate.lblHistory.Text
+                                              X2.My.MyProject.Forms.FrmHistoryUpdate.Close()
+                                          End If
+                                      End Sub
+            tmrClose.Start()
+            frm.Button2.PerformClick()
+        End Using
+        Assert.Contains(lastupdate, strHistory)
+        Using answer As New MsgBoxAnswer
+            frm.CmdRegister.PerformClick()
+            frm.Button1.PerformClick()
+            Assert.Equal({"Activation failed, you not have edinumber", "X2 " & vsn & " is up to date"}, answer.Texts)
+        End Using
+        Assert.Equal("0", GetSetting("X2", "H4EDI01", "flg"))
+        Assert.Equal("1234567890", GetSetting("X2", "H4EDI01", "ul"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>Mono prints only to an installed printer: the pages are drawn on a bitmap instead.</summary>
+    <Fact>
+    Public Sub LicenceAgreementPrintsItsPages()
+        Dim frm As New frmLisenceAgreement
+        frm.Show()
+        Dim objPage As New Drawing.Bitmap(850, 1100)
+        Dim objArgs As Drawing.Printing.PrintPageEventArgs
+        Dim intPages As Integer = 0
+        Dim objFlags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Drawing.Printing.PrintDocument).GetMethod("OnBeginPrint", objFlags).Invoke(frm.PrintDocument1, {New Drawing.Printing.PrintEventArgs})
+        Do
+            objArgs = New Drawing.Printing.PrintPageEventArgs(Drawing.Graphics.FromImage(objPage), New Drawing.Rectangle(100, 100, 650, 900), New Drawing.Rectangle(0, 0, 850, 1100), Nothing)
+            GetType(Drawing.Printing.PrintDocument).GetMethod("OnPrintPage", objFlags).Invoke(frm.PrintDocument1, {objArgs})
+            intPages = intPages + 1
+        Loop While objArgs.HasMorePages AndAlso intPages < 100
+        Assert.Equal(1, intPages)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ScheduledEventRunsTheConnection()
+        StartHub("H4EDI01", "H4EDI02")
+        NewApp("H4EDI01")
+        AddPartner("H4EDI02", "Bravo", "S")
+        Queue("H4EDI02", "Bravo", "SNRF1")
+        Sql("INSERT INTO XEvent (event_name, event_desc, event_type, event_day, start_time, end_time, event_interval) VALUES ('H4EVENT', 'All day', '1', '1111111', '00:00', '23:59', 15)")
+        Dim frm As New frmScheduller
+        frm.Show()
+        frm.lvEvent.Items(0).Selected = True
+        frm.cmdRun.PerformClick()
+        Dim datEnd As Date = Now.AddSeconds(30)
+        While X2.My.MyProject.Forms.frmRunScheduller.myNextSession = "" AndAlso Now < datEnd
+            Application.DoEvents()
+        End While
+        X2.My.MyProject.Forms.frmRunScheduller.Timer2.Enabled = False
+        Assert.Equal("Delivered", Scalar("SELECT status FROM XTransaction WHERE snrf = 'SNRF1'"))
+        X2.My.MyProject.Forms.frmRunScheduller.Close()
+    End Sub
 End Class
