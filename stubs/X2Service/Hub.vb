@@ -14,12 +14,13 @@
 '                    1 Active/Bilateral (the partner registered the opposite direction); else "no records found"
 '   sendDocument     0 delivered, 1 empty file, 2 not authorized, 3 unknown partner, 4 duplicate aprf+snrf,
 '                    7 no relationship (sender registered no partner,aprf,S)
-'   listMailBox      id,sender,aprf,snrf,yyyyMMddHHmmssff,status   status N new, A fetched
+'   listMailBox      id,sender,aprf,snrf,yyyyMMddHHmmssff,status   status N new, A fetched (D purged: not listed)
 '   listPostbox      id,receiver,aprf,snrf,yyyyMMddHHmmssff,status status 0 delivered, 1 completed (fetched);
 '                    the date is the fetch time once fetched, else the send time
 '   listMailBox/listPostbox: "no record found" when empty, "user not authorized" on a bad session
 '   extractDocByte   the UTF-8 bytes of the string sendDocument got; updateStatusMB marks it fetched
-'   deleteMailbox    number of fetched messages older than DAY days removed from the mailbox, -1 not authorized
+'   deleteMailbox    number of messages fetched more than DAY days ago purged from the mailbox (the sender's
+'                    postbox keeps them), -1 not authorized
 '   versionChecking  0 the client is up to date (this hub offers no newer version), -1 not authorized
 '   wscUserProfile / wscUpdateUserProfile  licence side: always refused ("no record found"; a fault for the Sub)
 ' Anything else (unknown id, bad session in extractDocByte, other operations) is a SOAP fault.
@@ -196,7 +197,7 @@ Module Hub
             Case "listMailBox"
                 If who Is Nothing Then Return New String() {"user not authorized"}
                 Dim status As String = P(op, "status")
-                For Each m In Msgs.FindAll(Function(x) Same(x.Receiver, who) AndAlso (status = "" OrElse x.Status = status))
+                For Each m In Msgs.FindAll(Function(x) Same(x.Receiver, who) AndAlso x.Status <> "D" AndAlso (status = "" OrElse x.Status = status))
                     lines.Add(m.Id & "," & m.Sender & "," & m.Aprf & "," & m.Snrf & "," & Stamp(m.Sent) & "," & m.Status)
                 Next
                 Return OrEmpty(lines, "no record found")
@@ -204,7 +205,7 @@ Module Hub
                 who = Auth(op, False)
                 If who Is Nothing Then Throw New Exception("user not authorized")
                 m = FindMsg(CLng(P(op, "id")))
-                If Not Same(m.Receiver, who) Then Throw New Exception("no record found")
+                If Not Same(m.Receiver, who) OrElse m.Status = "D" Then Throw New Exception("no record found")
                 Return m.Content
             Case "updateStatusMB"
                 m = FindMsg(CLng(P(op, "id")))
@@ -220,7 +221,11 @@ Module Hub
             Case "deleteMailbox"
                 If who Is Nothing Then Return -1
                 Dim limit As Date = Now.AddDays(-CInt(P(op, "day")))
-                Return Msgs.RemoveAll(Function(x) Same(x.Receiver, who) AndAlso x.Status = "A" AndAlso x.Sent < limit)
+                Dim purged As List(Of Msg) = Msgs.FindAll(Function(x) Same(x.Receiver, who) AndAlso x.Status = "A" AndAlso x.Fetched < limit)
+                For Each m In purged
+                    m.Status = "D"
+                Next
+                Return purged.Count
             Case "versionChecking"
                 If who Is Nothing Then Return -1
                 Return 0
