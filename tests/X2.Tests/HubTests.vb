@@ -26,6 +26,7 @@ Public Class HubTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If objHub IsNot Nothing AndAlso Not objHub.HasExited Then objHub.Kill()
+        ChDir(TestBin)
     End Sub
 
     ''' <summary>A fresh activated app folder, also the current folder as Sub Main makes it.</summary>
