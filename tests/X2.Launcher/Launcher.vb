@@ -9,6 +9,9 @@ Module Launcher
     ''' </summary>
     Sub Main(ByVal args() As String)
         Dim answer As New MsgBoxAnswer
+        ' What Sub Main reads from the registry before it starts RunEXT.
+        strtimeout = GetSetting("X2", GetMyEdinumber(), "timeout", "100000")
+        strtryconnect = GetSetting("X2", GetMyEdinumber(), "tryconnection", "3")
         If args(0) = "RUNEXT" Then
             cmd.RunEXT(Join(args.Skip(1).ToArray(), " "))
         Else

@@ -244,4 +244,16 @@ Public Class HubTests
         Assert.Equal("Delivered", Scalar("SELECT status FROM XTransaction WHERE snrf = 'SNRF1'"))
         X2.My.MyProject.Forms.frmRunScheduller.Close()
     End Sub
+
+    <Fact>
+    Public Sub ConnectCommandRunsTheSessionAndWritesStatusAndLog()
+        StartHub("H4EDI01", "H4EDI02")
+        Dim strA As String = NewApp("H4EDI01")
+        AddPartner("H4EDI02", "Bravo", "S")
+        Queue("H4EDI02", "Bravo", "SNRF1")
+        Launch(strA, "Connect X2 CON.STA CON.LOG space """"")
+        Assert.Equal({"0", "SUCCESS"}, File.ReadAllLines(Path.Combine(strA, "CON.STA")))
+        Assert.Equal("Delivered", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'S' AND snrf = 'SNRF1'"))
+        Assert.EndsWith(" SNRF1 Bravo Delivered", File.ReadAllText(Path.Combine(strA, "CON.LOG")).TrimEnd())
+    End Sub
 End Class
