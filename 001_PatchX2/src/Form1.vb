@@ -311,10 +311,10 @@ Public Class Form1
     Public Sub Slepy(Detik As Double)
         On Error Resume Next
         Dim t As Double
-        t = Timer
+        t = DateAndTime.Timer
         ' Timer counts seconds since midnight, so Slepy(0.6) waits about 0.6 s. DoEvents keeps the
         ' window painting while it waits.
-        Do Until Timer - t >= Detik
+        Do Until DateAndTime.Timer - t >= Detik
             Application.DoEvents()
         Loop
     End Sub
