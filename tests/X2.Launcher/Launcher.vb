@@ -6,6 +6,12 @@ Module Launcher
         Select Case args(0)
             Case "RUNEXT"
                 cmd.RunEXT(Join(args.Skip(1).ToArray(), " "))
+            Case "PATCHX2"
+                ' PatchX2 in this process, its message boxes answered and their texts written out
+                ' when it ends.
+                Dim answer As New MsgBoxAnswer
+                AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Console.Write(Join(answer.Texts.ToArray(), vbLf))
+                AppDomain.CurrentDomain.ExecuteAssembly("PatchX2.exe")
         End Select
     End Sub
 End Module
