@@ -3,12 +3,17 @@
 Module Launcher
 
     ''' <summary>
-    ''' RUNEXT args: cmd.RunEXT with the rest of the command line. Else the routines of cmd that
-    ''' RunEXT's commands call behind its online-activation gate, each as a name and its arguments,
-    ''' several separated by ";". Message boxes are answered with OK and written to the console.
+    ''' PATCHX2: PatchX2.exe in this process. RUNEXT args: cmd.RunEXT with the rest of the command
+    ''' line. Else the routines of cmd that RunEXT's commands call behind its online-activation
+    ''' gate, each as a name and its arguments, several separated by ";". Message boxes are
+    ''' answered with OK and written to the console.
     ''' </summary>
     Sub Main(ByVal args() As String)
         Dim answer As New MsgBoxAnswer
+        If args(0) = "PATCHX2" Then
+            AppDomain.CurrentDomain.ExecuteAssembly("PatchX2.exe")
+            Exit Sub
+        End If
         ' What Sub Main reads from the registry before it starts RunEXT.
         strtimeout = GetSetting("X2", GetMyEdinumber(), "timeout", "100000")
         strtryconnect = GetSetting("X2", GetMyEdinumber(), "tryconnection", "3")
