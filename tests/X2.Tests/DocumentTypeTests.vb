@@ -42,4 +42,55 @@ Public Class DocumentTypeTests
                      "N" & "NO'TE".PadRight(50),
                      File.ReadAllText(Path.Combine(strFolder, "RESPIB15.FLT")))
     End Sub
+
+    <Fact>
+    Public Sub InstallCopiesRulesWritesDocumentAndAsksBeforeOverwrite()
+        Dim strApp As String = NewAppFolder()
+        Activate("D5EDI03")
+        Dim strSource As String = Path.Combine(strApp, "source")
+        Directory.CreateDirectory(strSource)
+        For Each strFile As String In Directory.GetFiles(Path.Combine(TestBin, "Resources"))
+            File.Copy(strFile, Path.Combine(strSource, Path.GetFileName(strFile)))
+        Next
+        File.WriteAllText(Path.Combine(strSource, "EXTREME.DAT"), "Dokumen PIB;DOKPIB15;EDIFACT;Import declaration" & vbCrLf & "Respon PIB;RESPIB15;EDIFACT;Import response" & vbCrLf)
+        Using answer As New MsgBoxAnswer
+            ZXPATH = strApp & "\"
+            OpenForm(X2.My.MyProject.Forms.frmInstall)
+            Assert.Equal({"Invalid eXtreme Document Source!"}, answer.Texts)
+        End Using
+
+        ZXPATH = strSource & "\"
+        Dim frm As frmInstall = X2.My.MyProject.Forms.frmInstall
+        OpenForm(frm)
+        frm.lvDocument0.Items(0).Selected = True
+        frm.cmdInstall.PerformClick()
+        Assert.Equal("Dokumen PIB", Scalar("SELECT doc_name FROM XDocument WHERE aprf = 'DOKPIB15'"))
+        Assert.Equal(File.ReadAllText(Path.Combine(strSource, "DOKPIB15.MAP")), File.ReadAllText(Path.Combine(strApp, "DOKPIB15.MAP")))
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdInstallAll.PerformClick()
+            Assert.Equal({"Document already exists, Overwrite ?"}, answer.Texts)
+        End Using
+        Assert.Equal(3L, Scalar("SELECT count(*) FROM XDocument"))
+        Assert.True(File.Exists(Path.Combine(strApp, "RESPIB15.CFG")))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesDocumentAndRulesButKeepsDefaultAndUsedDocuments()
+        Dim strApp As String = DocFolder("D5EDI04")
+        Sql("INSERT INTO XDocument VALUES ('DOKPIB15', 'Dokumen PIB', 'EDIFACT', '', 'DOKPIB15.CFG', 'DOKPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XDocument VALUES ('RESPIB15', 'Respon PIB', 'EDIFACT', '', 'RESPIB15.CFG', 'RESPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('D5EDI99', 'RESPIB15', 'Respon PIB', 'R')")
+        Dim frm As New frmdocument
+        frm.Show()
+        For Each item As ListViewItem In frm.lvDocument.Items
+            item.Selected = True
+        Next
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.Button1.PerformClick()
+            Assert.Equal({"Are you sure want to delete this document ?", "Cannot delete default document", "Fail to delete document."}, answer.Texts)
+        End Using
+        Assert.Equal({"Non EDI Document", "Respon PIB"}, frm.lvDocument.Items.Cast(Of ListViewItem).Select(Function(item) item.Text))
+        Assert.False(File.Exists(Path.Combine(strApp, "DOKPIB15.CFG")) Or File.Exists(Path.Combine(strApp, "DOKPIB15.MAP")))
+        Assert.True(File.Exists(Path.Combine(strApp, "RESPIB15.CFG")))
+    End Sub
 End Class
