@@ -63,20 +63,21 @@ Public Class frmAddFile
 
     ''' <summary>
     ''' Lists the partner's outgoing ('S') relationships, looked up by the partner's edinumber, into
-    ''' cboDocument as "doc_name [aprf ]", using the shared StrSQL, objCommand and objDataReader.
+    ''' cboDocument as "doc_name [aprf]", using the shared StrSQL, objCommand and objDataReader.
     ''' </summary>
     Private Sub ShowDocuments(ByVal strLocalname As String)
+        Dim strEdinumber As String = Localname2Edinumber(strLocalname)
         StrSQL = "SELECT XRelationship.doc_name, XRelationship.aprf " _
             & "FROM XRelationship WHERE XRelationship.edinumber = ?" _
             & " AND XRelationship.direction = 'S'"
 
         openConn()
         objCommand = New OleDb.OleDbCommand(StrSQL, conn)
-        objCommand.Parameters.AddWithValue("?", Localname2Edinumber(strLocalname))
+        objCommand.Parameters.AddWithValue("?", strEdinumber)
         objDataReader = objCommand.ExecuteReader()
         cboDocument.Items.Clear()
         While objDataReader.Read()
-            cboDocument.Items.Add(objDataReader("doc_name").ToString() & " [" & objDataReader("aprf").ToString() & " ]")
+            cboDocument.Items.Add(objDataReader("doc_name").ToString() & " [" & objDataReader("aprf").ToString() & "]")
         End While
 
     End Sub
@@ -142,8 +143,8 @@ Public Class frmAddFile
             Exit Sub
         End If
 
-        ' Takes the text between "[" and the last character: for "Invoice [INV01 ]", "[" is at 9
-        ' and length is 16, so Mid(s, 10, 6) gives "INV01 ", trimmed to "INV01" and compared
+        ' Takes the text between "[" and the last character: for "Invoice [INV01]", "[" is at 9
+        ' and length is 15, so Mid(s, 10, 5) gives "INV01", trimmed to "INV01" and compared
         ' case-insensitively.
         dblCk2 = Mid(strDocName, InStr(1, strDocName, "[") + 1, Len(strDocName) - InStr(1, strDocName, "[") - 1)
         If Trim(UCase(dblCk)) <> Trim(UCase(dblCk2)) Then

@@ -6,6 +6,16 @@ Module Launcher
         Select Case args(0)
             Case "RUNEXT"
                 cmd.RunEXT(Join(args.Skip(1).ToArray(), " "))
+            Case "ADDFILE"
+                ' frmAddFile as the user fills it: first partner, its first document, the file
+                ' args(1) of the app folder; then Add (AddQueuedList uses Application.StartupPath).
+                Dim frm As New frmAddFile
+                frm.Show()
+                Application.DoEvents()
+                frm.cboPartner.SelectedIndex = 0
+                frm.cboDocument.SelectedIndex = 0
+                frm.fileList.SelectedItem = args(1)
+                frm.cmdAdd.PerformClick()
         End Select
     End Sub
 End Module

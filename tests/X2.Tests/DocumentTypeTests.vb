@@ -93,4 +93,26 @@ Public Class DocumentTypeTests
         Assert.False(File.Exists(Path.Combine(strApp, "DOKPIB15.CFG")) Or File.Exists(Path.Combine(strApp, "DOKPIB15.MAP")))
         Assert.True(File.Exists(Path.Combine(strApp, "RESPIB15.CFG")))
     End Sub
+
+    ''' <summary>DocFolder with the document DOKPIB15, partner PARTNER1 (D5EDI99) sending it, and DOKPIB15.TXT.</summary>
+    Private Shared Function OutboundFolder(ByVal strEdinumber As String) As String
+        Dim strApp As String = DocFolder(strEdinumber)
+        Sql("INSERT INTO XDocument VALUES ('DOKPIB15', 'Dokumen PIB', 'EDIFACT', '', 'DOKPIB15.CFG', 'DOKPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI99', 'PARTNER1', '7', '0')")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('D5EDI99', 'DOKPIB15', 'Dokumen PIB', 'S')")
+        File.Copy(Path.Combine(TestBin, "Data", "DOKPIB15.TXT"), Path.Combine(strApp, "DOKPIB15.TXT"))
+        CopyPrograms(strApp)
+        Return strApp
+    End Function
+
+    <Fact>
+    Public Sub AddQueuesConvertedSignedEncryptedFile()
+        Dim strApp As String = OutboundFolder("D5EDI05")
+        Dim strOut As String = Run("mono", "X2.Launcher.exe ADDFILE DOKPIB15.TXT", strApp)
+        Dim strFile As String = CStr(Scalar("SELECT filename FROM XTransaction WHERE edinumber = 'D5EDI99' AND aprf = 'DOKPIB15' AND trans_type = 'O' AND status = 'Queued'"))
+        Assert.True(strFile IsNot Nothing, strOut & File.ReadAllText(Path.Combine(strApp, "errlog")))
+        Dim strEnvelope As String = DecryptStrARC4(File.ReadAllText(Path.Combine(strApp, strFile.Replace("\", "/"))))
+        Assert.StartsWith("<MESSAGES><PAYLOAD>UNB+UNOA:2+X2+PARTNER+20240105+D5DOC00001'", strEnvelope)
+        Assert.Single(Directory.GetFiles(Path.Combine(strApp, "History"), "edix2_DOKPIB15_*"))
+    End Sub
 End Class
