@@ -115,4 +115,65 @@ Public Class DocumentTypeTests
         Assert.StartsWith("<MESSAGES><PAYLOAD>UNB+UNOA:2+X2+PARTNER+20240105+D5DOC00001'", strEnvelope)
         Assert.Single(Directory.GetFiles(Path.Combine(strApp, "History"), "edix2_DOKPIB15_*"))
     End Sub
+
+    ''' <summary>Writes the program's own envelope (ChkUseCert) of the text as a stored transaction file and its row.</summary>
+    Private Shared Sub StoreTransaction(ByVal strLocalname As String, ByVal strAPRF As String, ByVal strType As String, ByVal strStatus As String, ByVal strText As String)
+        Dim strFile As String = "Doc\20240106\" & strAPRF & "\" & strType & "0000000001.DAT"
+        Directory.CreateDirectory(Path.Combine(appPath, "Doc", "20240106", strAPRF))
+        File.WriteAllText(Path.Combine(appPath, strFile.Replace("\", "/")), ChkUseCert(strText, strLocalname))
+        Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status, filename, datetime1, datetime5) VALUES ((SELECT edinumber FROM XPartner WHERE localname = ?), ?, '1', ?, ?, ?, '20240106:101010', '20240106:101010')", strLocalname, strAPRF, If(strType = "TX", "O", "R"), strStatus, strFile)
+    End Sub
+
+    ''' <summary>Presses the button, then closes the frmInfo dialog it opens and returns the text it showed.</summary>
+    Private Shared Function ViewText(ByVal cmdView As Button) As String
+        Dim strText As String = Nothing
+        Dim tmrClose As New Timer With {.Interval = 50}
+        AddHandler tmrClose.Tick, Sub()
+                                      If X2.My.MyProject.Forms.frmInfo.Visible Then
+                                          strText = X2.My.MyProject.Forms.frmInfo.rtbInfo.Text
+                                          X2.My.MyProject.Forms.frmInfo.Close()
+                                      End If
+                                  End Sub
+        tmrClose.Start()
+        cmdView.PerformClick()
+        tmrClose.Stop()
+        Return strText
+    End Function
+
+    Private Shared Function Items(ByVal frm As Form, ByVal strList As String) As ListView.ListViewItemCollection
+        Return CType(frm.Controls.Find(strList, True)(0), ListView).Items
+    End Function
+
+    <Fact>
+    Public Sub OutboundViewShowsStoredFile()
+        Dim strApp As String = DocFolder("D5EDI06")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI99', 'PARTNER1', '7', '0')")
+        StoreTransaction("PARTNER1", "DOKPIB15", "TX", "Queued", "UNB+UNOA:2+X2'")
+        Dim frm As New frmOutbound
+        frm.Show()
+        Items(frm, "lvOutbound")(0).Selected = True
+        Assert.Equal(File.ReadAllText(Path.Combine(strApp, "Doc/20240106/DOKPIB15/TX0000000001.DAT")), ViewText(frm.cmdView))
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedViewTranslateAndReextract()
+        Dim strApp As String = DocFolder("D5EDI07")
+        Sql("INSERT INTO XDocument VALUES ('RESPIB15', 'Respon PIB', 'EDIFACT', '', 'RESPIB15.CFG', 'RESPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI98', 'PARTNER2', '1', '0')")
+        Dim strEdifact As String = File.ReadAllText(Path.Combine(TestBin, "Data", "RESPIB15.EDI"))
+        StoreTransaction("PARTNER2", "RESPIB15", "RX", "Received", strEdifact)
+        Dim frm As New frmReceived
+        frm.Show()
+        Items(frm, "lvReceived")(0).Selected = True
+        ViewText(frm.cmdView)
+        Assert.Equal(strEdifact, X2.My.MyProject.Forms.frmInfo.strEdifact)
+        Assert.True(ValidsignatureStrSHA256(strEdifact, X2.My.MyProject.Forms.frmInfo.strSignature))
+
+        frm.cmdTranslate.PerformClick()
+        Assert.Equal("Translated", Items(frm, "lvReceived")(0).SubItems(6).Text)
+        Assert.StartsWith("HD5DOC0000120240106OK " & Environment.NewLine & "NBARANG+DOKUMEN: LENGKAP", File.ReadAllText(Path.Combine(strApp, "RESPIB15.FLT")))
+        Items(frm, "lvReceived")(0).Selected = True
+        frm.cmdReextract.PerformClick()
+        Assert.Equal("Received", Items(frm, "lvReceived")(0).SubItems(6).Text)
+    End Sub
 End Class
