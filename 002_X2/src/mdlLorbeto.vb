@@ -107,7 +107,7 @@ Module mdlLorbeto
             Else
                 objPubKey = objCert.ExportPublicKey()
                 pubKeyXml = objPubKey.GetXml()
-                success = objRsa.ImportPrivateKey(pubKeyXml)
+                success = objRsa.ImportPublicKey(pubKeyXml)
                 If Not success Then
                     MsgBox(objRsa.LastErrorText, MsgBoxStyle.OkOnly)
                 Else

@@ -176,4 +176,23 @@ Public Class DocumentTypeTests
         frm.cmdReextract.PerformClick()
         Assert.Equal("Received", Items(frm, "lvReceived")(0).SubItems(6).Text)
     End Sub
+
+    <Fact>
+    Public Sub ValidateSignAcceptsPartnersSignatureAndRefusesTamperedText()
+        Dim strApp As String = DocFolder("D5EDI08")
+        Directory.CreateDirectory(Path.Combine(strApp, "cer"))
+        File.Copy(Path.Combine(TestBin, "Data", "partner.cer"), Path.Combine(strApp, "cer", "partner.cer"))
+        Dim objCert As New Chilkat.Cert
+        objCert.LoadPfxFile(Path.Combine(TestBin, "Data", "partner.pfx"), "secret")
+        Dim objRsa As New Chilkat.Rsa
+        objRsa.UnlockComponent("test")
+        objRsa.EncodingMode = "base64"
+        objRsa.ImportPrivateKey(objCert.ExportPrivateKey().GetXml())
+        Dim strSignature As String = objRsa.SignStringENC("BGM+D5DOC00001'", "SHA-1")
+        Using answer As New MsgBoxAnswer
+            Assert.True(validate_sign("BGM+D5DOC00001'", "partner.cer", "", strSignature))
+            Assert.False(validate_sign("BGM+D5DOC00002'", "partner.cer", "", strSignature))
+            Assert.Empty(answer.Texts)
+        End Using
+    End Sub
 End Class
