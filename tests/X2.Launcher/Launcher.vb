@@ -4,7 +4,7 @@ Module Launcher
 
     ''' <summary>
     ''' PATCHX2: PatchX2.exe in this process. RUNEXT args: cmd.RunEXT with the rest of the command
-    ''' line. Else the routines of cmd that RunEXT's commands call behind its online-activation
+    ''' line. ADDFILE file: frmAddFile's Add. Else the routines of cmd that RunEXT's commands call behind its online-activation
     ''' gate, each as a name and its arguments, several separated by ";". Message boxes are
     ''' answered with OK and written to the console.
     ''' </summary>
@@ -19,6 +19,16 @@ Module Launcher
         strtryconnect = GetSetting("X2", GetMyEdinumber(), "tryconnection", "3")
         If args(0) = "RUNEXT" Then
             cmd.RunEXT(Join(args.Skip(1).ToArray(), " "))
+        ElseIf args(0) = "ADDFILE" Then
+            ' frmAddFile as the user fills it: first partner, its first document, the file
+            ' args(1) of the app folder; then Add (AddQueuedList uses Application.StartupPath).
+            Dim frm As New frmAddFile
+            frm.Show()
+            Application.DoEvents()
+            frm.cboPartner.SelectedIndex = 0
+            frm.cboDocument.SelectedIndex = 0
+            frm.fileList.SelectedItem = args(1)
+            frm.cmdAdd.PerformClick()
         Else
             For Each strCall As String In Split(Join(args, vbLf), vbLf & ";" & vbLf)
                 Dim strArgs() As String = Split(strCall, vbLf)

@@ -4,6 +4,7 @@ Public Class LoginTests
     Public Sub AdministratorLogsInWithRightsAndBlankUserOrWrongPasswordIsRefused()
         NewAppFolder()
         Activate("EDI001")
+        X2.My.MyProject.Forms.mdiMain.Hide()
         Dim frm As New frmLogin
         frm.Show()
         Using answer As New MsgBoxAnswer

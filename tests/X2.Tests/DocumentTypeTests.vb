@@ -1,0 +1,198 @@
+''' <summary>
+''' The shipped document types DOKPIB15 and RESPIB15 (001_PatchX2/src/Resources): their rules run
+''' through FrmParser.XMLXSL, and the jobs that use them.
+''' </summary>
+Public Class DocumentTypeTests
+
+    ''' <summary>A fresh app folder holding the shipped CFG/MAP files, made the current folder as Sub Main does.</summary>
+    Private Shared Function DocFolder(ByVal strEdinumber As String) As String
+        Dim strFolder As String = NewAppFolder()
+        Activate(strEdinumber)
+        For Each strFile As String In Directory.GetFiles(Path.Combine(TestBin, "Resources"))
+            File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)))
+        Next
+        Directory.SetCurrentDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    ''' <summary>Runs one rule file the way its callers do: MAP copied to XSL, then XMLXSL.</summary>
+    Private Shared Sub Convert(ByVal strFolder As String, ByVal strAPRF As String, ByVal strInput As String)
+        File.Copy(Path.Combine(TestBin, "Data", strInput), Path.Combine(strFolder, strInput))
+        File.Copy(Path.Combine(strFolder, strAPRF & ".MAP"), Path.Combine(strFolder, strAPRF & ".XSL"))
+        X2.My.MyProject.Forms.FrmParser.XMLXSL(strAPRF & ".CFG")
+        X2.My.MyProject.Forms.FrmParser.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DokPib15TurnsFixedWidthLayersIntoEdifactWithReleaseCharacters()
+        Dim strFolder As String = DocFolder("D5EDI01")
+        Convert(strFolder, "DOKPIB15", "DOKPIB15.TXT")
+        Assert.Equal("UNB+UNOA:2+X2+PARTNER+20240105+D5DOC00001'UNH+D5DOC00001+DOKPIB:D:15:ID'BGM+D5DOC00001'" &
+                     "DTM+137:20240105'NAD+IM+PT ANEKA?+JAYA?'S'LIN+00001+KAIN KATUN?: 100??'QTY+1:0000000012'" &
+                     "LIN+00002+BENANG'QTY+1:0000000003'UNT+9+D5DOC00001'UNZ+1+D5DOC00001'",
+                     File.ReadAllText(Path.Combine(strFolder, "DOKPIB15.EDI")))
+    End Sub
+
+    <Fact>
+    Public Sub RespIb15TurnsEdifactWithReleaseCharactersIntoFixedWidthLines()
+        Dim strFolder As String = DocFolder("D5EDI02")
+        Convert(strFolder, "RESPIB15", "RESPIB15.EDI")
+        Assert.Equal("HD5DOC0000120240106OK " & Environment.NewLine &
+                     "N" & "BARANG+DOKUMEN: LENGKAP".PadRight(50) & Environment.NewLine &
+                     "N" & "NO'TE".PadRight(50),
+                     File.ReadAllText(Path.Combine(strFolder, "RESPIB15.FLT")))
+    End Sub
+
+    <Fact>
+    Public Sub InstallCopiesRulesWritesDocumentAndAsksBeforeOverwrite()
+        Dim strApp As String = NewAppFolder()
+        Activate("D5EDI03")
+        Dim strSource As String = Path.Combine(strApp, "source")
+        Directory.CreateDirectory(strSource)
+        For Each strFile As String In Directory.GetFiles(Path.Combine(TestBin, "Resources"))
+            File.Copy(strFile, Path.Combine(strSource, Path.GetFileName(strFile)))
+        Next
+        File.WriteAllText(Path.Combine(strSource, "EXTREME.DAT"), "Dokumen PIB;DOKPIB15;EDIFACT;Import declaration" & vbCrLf & "Respon PIB;RESPIB15;EDIFACT;Import response" & vbCrLf)
+        Using answer As New MsgBoxAnswer
+            ZXPATH = strApp & "\"
+            OpenForm(X2.My.MyProject.Forms.frmInstall)
+            Assert.Equal({"Invalid eXtreme Document Source!"}, answer.Texts)
+        End Using
+
+        ZXPATH = strSource & "\"
+        Dim frm As frmInstall = X2.My.MyProject.Forms.frmInstall
+        OpenForm(frm)
+        frm.lvDocument0.Items(0).Selected = True
+        frm.cmdInstall.PerformClick()
+        Assert.Equal("Dokumen PIB", Scalar("SELECT doc_name FROM XDocument WHERE aprf = 'DOKPIB15'"))
+        Assert.Equal(File.ReadAllText(Path.Combine(strSource, "DOKPIB15.MAP")), File.ReadAllText(Path.Combine(strApp, "DOKPIB15.MAP")))
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.cmdInstallAll.PerformClick()
+            Assert.Equal({"Document already exists, Overwrite ?"}, answer.Texts)
+        End Using
+        Assert.Equal(3L, Scalar("SELECT count(*) FROM XDocument"))
+        Assert.True(File.Exists(Path.Combine(strApp, "RESPIB15.CFG")))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesDocumentAndRulesButKeepsDefaultAndUsedDocuments()
+        Dim strApp As String = DocFolder("D5EDI04")
+        Sql("INSERT INTO XDocument VALUES ('DOKPIB15', 'Dokumen PIB', 'EDIFACT', '', 'DOKPIB15.CFG', 'DOKPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XDocument VALUES ('RESPIB15', 'Respon PIB', 'EDIFACT', '', 'RESPIB15.CFG', 'RESPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('D5EDI99', 'RESPIB15', 'Respon PIB', 'R')")
+        Dim frm As New frmdocument
+        frm.Show()
+        For Each item As ListViewItem In frm.lvDocument.Items
+            item.Selected = True
+        Next
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            frm.Button1.PerformClick()
+            Assert.Equal({"Are you sure want to delete this document ?", "Cannot delete default document", "Fail to delete document."}, answer.Texts)
+        End Using
+        Assert.Equal({"Non EDI Document", "Respon PIB"}, frm.lvDocument.Items.Cast(Of ListViewItem).Select(Function(item) item.Text))
+        Assert.False(File.Exists(Path.Combine(strApp, "DOKPIB15.CFG")) Or File.Exists(Path.Combine(strApp, "DOKPIB15.MAP")))
+        Assert.True(File.Exists(Path.Combine(strApp, "RESPIB15.CFG")))
+    End Sub
+
+    ''' <summary>DocFolder with the document DOKPIB15, partner PARTNER1 (D5EDI99) sending it, and DOKPIB15.TXT.</summary>
+    Private Shared Function OutboundFolder(ByVal strEdinumber As String) As String
+        Dim strApp As String = DocFolder(strEdinumber)
+        Sql("INSERT INTO XDocument VALUES ('DOKPIB15', 'Dokumen PIB', 'EDIFACT', '', 'DOKPIB15.CFG', 'DOKPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI99', 'PARTNER1', '7', '0')")
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('D5EDI99', 'DOKPIB15', 'Dokumen PIB', 'S')")
+        File.Copy(Path.Combine(TestBin, "Data", "DOKPIB15.TXT"), Path.Combine(strApp, "DOKPIB15.TXT"))
+        CopyPrograms(strApp)
+        Return strApp
+    End Function
+
+    <Fact>
+    Public Sub AddQueuesConvertedSignedEncryptedFile()
+        Dim strApp As String = OutboundFolder("D5EDI05")
+        Dim strOut As String = Run("mono", "X2.Launcher.exe ADDFILE DOKPIB15.TXT", strApp)
+        Dim strFile As String = CStr(Scalar("SELECT filename FROM XTransaction WHERE edinumber = 'D5EDI99' AND aprf = 'DOKPIB15' AND trans_type = 'O' AND status = 'Queued'"))
+        Assert.True(strFile IsNot Nothing, strOut & File.ReadAllText(Path.Combine(strApp, "errlog")))
+        Dim strEnvelope As String = DecryptStrARC4(File.ReadAllText(Path.Combine(strApp, strFile.Replace("\", "/"))))
+        Assert.StartsWith("<MESSAGES><PAYLOAD>UNB+UNOA:2+X2+PARTNER+20240105+D5DOC00001'", strEnvelope)
+        Assert.Single(Directory.GetFiles(Path.Combine(strApp, "History"), "edix2_DOKPIB15_*"))
+    End Sub
+
+    ''' <summary>Writes the program's own envelope (ChkUseCert) of the text as a stored transaction file and its row.</summary>
+    Private Shared Sub StoreTransaction(ByVal strLocalname As String, ByVal strAPRF As String, ByVal strType As String, ByVal strStatus As String, ByVal strText As String)
+        Dim strFile As String = "Doc\20240106\" & strAPRF & "\" & strType & "0000000001.DAT"
+        Directory.CreateDirectory(Path.Combine(appPath, "Doc", "20240106", strAPRF))
+        File.WriteAllText(Path.Combine(appPath, strFile.Replace("\", "/")), ChkUseCert(strText, strLocalname))
+        Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status, filename, datetime1, datetime5) VALUES ((SELECT edinumber FROM XPartner WHERE localname = ?), ?, '1', ?, ?, ?, '20240106:101010', '20240106:101010')", strLocalname, strAPRF, If(strType = "TX", "O", "R"), strStatus, strFile)
+    End Sub
+
+    ''' <summary>Presses the button, then closes the frmInfo dialog it opens and returns the text it showed.</summary>
+    Private Shared Function ViewText(ByVal cmdView As Button) As String
+        Dim strText As String = Nothing
+        Dim tmrClose As New Timer With {.Interval = 50}
+        AddHandler tmrClose.Tick, Sub()
+                                      If X2.My.MyProject.Forms.frmInfo.Visible Then
+                                          strText = X2.My.MyProject.Forms.frmInfo.rtbInfo.Text
+                                          X2.My.MyProject.Forms.frmInfo.Close()
+                                      End If
+                                  End Sub
+        tmrClose.Start()
+        cmdView.PerformClick()
+        tmrClose.Stop()
+        Return strText
+    End Function
+
+    Private Shared Function Items(ByVal frm As Form, ByVal strList As String) As ListView.ListViewItemCollection
+        Return CType(frm.Controls.Find(strList, True)(0), ListView).Items
+    End Function
+
+    <Fact>
+    Public Sub OutboundViewShowsStoredFile()
+        Dim strApp As String = DocFolder("D5EDI06")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI99', 'PARTNER1', '7', '0')")
+        StoreTransaction("PARTNER1", "DOKPIB15", "TX", "Queued", "UNB+UNOA:2+X2'")
+        Dim frm As New frmOutbound
+        frm.Show()
+        Items(frm, "lvOutbound")(0).Selected = True
+        Assert.Equal(File.ReadAllText(Path.Combine(strApp, "Doc/20240106/DOKPIB15/TX0000000001.DAT")), ViewText(frm.cmdView))
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedViewTranslateAndReextract()
+        Dim strApp As String = DocFolder("D5EDI07")
+        Sql("INSERT INTO XDocument VALUES ('RESPIB15', 'Respon PIB', 'EDIFACT', '', 'RESPIB15.CFG', 'RESPIB15.MAP', '20240105:101010')")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI98', 'PARTNER2', '1', '0')")
+        Dim strEdifact As String = File.ReadAllText(Path.Combine(TestBin, "Data", "RESPIB15.EDI"))
+        StoreTransaction("PARTNER2", "RESPIB15", "RX", "Received", strEdifact)
+        Dim frm As New frmReceived
+        frm.Show()
+        Items(frm, "lvReceived")(0).Selected = True
+        ViewText(frm.cmdView)
+        Assert.Equal(strEdifact, X2.My.MyProject.Forms.frmInfo.strEdifact)
+        Assert.True(ValidsignatureStrSHA256(strEdifact, X2.My.MyProject.Forms.frmInfo.strSignature))
+
+        frm.cmdTranslate.PerformClick()
+        Assert.Equal("Translated", Items(frm, "lvReceived")(0).SubItems(6).Text)
+        Assert.StartsWith("HD5DOC0000120240106OK " & Environment.NewLine & "NBARANG+DOKUMEN: LENGKAP", File.ReadAllText(Path.Combine(strApp, "RESPIB15.FLT")))
+        Items(frm, "lvReceived")(0).Selected = True
+        frm.cmdReextract.PerformClick()
+        Assert.Equal("Received", Items(frm, "lvReceived")(0).SubItems(6).Text)
+    End Sub
+
+    <Fact>
+    Public Sub ValidateSignAcceptsPartnersSignatureAndRefusesTamperedText()
+        Dim strApp As String = DocFolder("D5EDI08")
+        Directory.CreateDirectory(Path.Combine(strApp, "cer"))
+        File.Copy(Path.Combine(TestBin, "Data", "partner.cer"), Path.Combine(strApp, "cer", "partner.cer"))
+        Dim objCert As New Chilkat.Cert
+        objCert.LoadPfxFile(Path.Combine(TestBin, "Data", "partner.pfx"), "secret")
+        Dim objRsa As New Chilkat.Rsa
+        objRsa.UnlockComponent("test")
+        objRsa.EncodingMode = "base64"
+        objRsa.ImportPrivateKey(objCert.ExportPrivateKey().GetXml())
+        Dim strSignature As String = objRsa.SignStringENC("BGM+D5DOC00001'", "SHA-1")
+        Using answer As New MsgBoxAnswer
+            Assert.True(validate_sign("BGM+D5DOC00001'", "partner.cer", "", strSignature))
+            Assert.False(validate_sign("BGM+D5DOC00002'", "partner.cer", "", strSignature))
+            Assert.Empty(answer.Texts)
+        End Using
+    End Sub
+End Class
