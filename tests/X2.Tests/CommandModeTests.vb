@@ -52,4 +52,32 @@ Public Class CommandModeTests
         Assert.Equal({"0", "SUCCESS"}, File.ReadAllLines(Path.Combine(strFolder, "UNQ.STA")))
         Assert.Equal("5 Partner2 QUEUED", File.ReadAllText(Path.Combine(strFolder, "UNQ.LOG")))
     End Sub
+
+    <Fact>
+    Public Sub AddQueueQueuesTheFileAndWritesTheErrorCodes()
+        Dim strApp As String = DocumentTypeTests.OutboundFolder("EDI001")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('EDI003', 'PARTNER3', '1', '0')")
+        Dim strQueue As String = " ; AddQueued """" {0} {1} DOKPIB15 ""Dokumen PIB"" {2}.STA {2}.LOG space """""
+        Launch(strApp, "ParsingLogger ""@snrf @partner @tracking""" & String.Format(strQueue, "DOKPIB15.TXT", "PARTNER1", "OK") &
+               String.Format(strQueue, "DOKPIB15.TXT", "PARTNER3", "NOREL"))
+        Dim strSnrf As String = CStr(Scalar("SELECT snrf FROM XTransaction WHERE edinumber = 'D5EDI99' AND aprf = 'DOKPIB15' AND trans_type = 'O' AND status = 'Queued'"))
+        Assert.Equal({"0", "SUCCESS"}, File.ReadAllLines(Path.Combine(strApp, "OK.STA")))
+        Assert.Equal(strSnrf & " PARTNER1 QUEUED", File.ReadAllText(Path.Combine(strApp, "OK.LOG")).Trim())
+        Assert.Equal("2", File.ReadAllLines(Path.Combine(strApp, "NOREL.STA"))(0))
+        File.Delete(Path.Combine(strApp, "DOKPIB15.MAP"))
+        Launch(strApp, String.Format(strQueue, "DOKPIB15.TXT", "PARTNER1", "NOMAP").Substring(3))
+        Assert.Equal({"1", ",DOKPIB15.MAP Not Found,"}, File.ReadAllLines(Path.Combine(strApp, "NOMAP.STA")))
+        Assert.Equal(1L, Scalar("SELECT count(*) FROM XTransaction"))
+    End Sub
+
+    <Fact>
+    Public Sub ExtractTranslatesReceivedDocumentsIntoTheFlatFile()
+        Dim strApp As String = DocumentTypeTests.OutboundFolder("EDI001")
+        DocumentTypeTests.StoreTransaction("PARTNER1", "RESPIB15", "RX", "Received", File.ReadAllText(Path.Combine(TestBin, "Data", "RESPIB15.EDI")))
+        Launch(strApp, "Extract PARTNER1 RESPIB15 R EX.STA EX.LOG enter RESPONSE.TXT """"")
+        Assert.Equal({"0", "SUCCESS"}, File.ReadAllLines(Path.Combine(strApp, "EX.STA")))
+        Assert.StartsWith("HD5DOC0000120240106OK ", File.ReadAllText(Path.Combine(strApp, "RESPONSE.TXT")))
+        Assert.Equal("Translated", Scalar("SELECT status FROM XTransaction WHERE aprf = 'RESPIB15'"))
+        Assert.Equal({"1", "PARTNER1", "Received"}, File.ReadAllLines(Path.Combine(strApp, "EX.LOG")).Skip(2))
+    End Sub
 End Class

@@ -95,7 +95,7 @@ Public Class DocumentTypeTests
     End Sub
 
     ''' <summary>DocFolder with the document DOKPIB15, partner PARTNER1 (D5EDI99) sending it, and DOKPIB15.TXT.</summary>
-    Private Shared Function OutboundFolder(ByVal strEdinumber As String) As String
+    Friend Shared Function OutboundFolder(ByVal strEdinumber As String) As String
         Dim strApp As String = DocFolder(strEdinumber)
         Sql("INSERT INTO XDocument VALUES ('DOKPIB15', 'Dokumen PIB', 'EDIFACT', '', 'DOKPIB15.CFG', 'DOKPIB15.MAP', '20240105:101010')")
         Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI99', 'PARTNER1', '7', '0')")
@@ -117,7 +117,7 @@ Public Class DocumentTypeTests
     End Sub
 
     ''' <summary>Writes the program's own envelope (ChkUseCert) of the text as a stored transaction file and its row.</summary>
-    Private Shared Sub StoreTransaction(ByVal strLocalname As String, ByVal strAPRF As String, ByVal strType As String, ByVal strStatus As String, ByVal strText As String)
+    Friend Shared Sub StoreTransaction(ByVal strLocalname As String, ByVal strAPRF As String, ByVal strType As String, ByVal strStatus As String, ByVal strText As String)
         Dim strFile As String = "Doc\20240106\" & strAPRF & "\" & strType & "0000000001.DAT"
         Directory.CreateDirectory(Path.Combine(appPath, "Doc", "20240106", strAPRF))
         File.WriteAllText(Path.Combine(appPath, strFile.Replace("\", "/")), ChkUseCert(strText, strLocalname))

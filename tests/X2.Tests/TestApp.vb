@@ -49,9 +49,10 @@ Module TestApp
         objInfo.RedirectStandardOutput = True
         objInfo.RedirectStandardError = True
         Dim objProc As Process = Process.Start(objInfo)
-        Dim strOut As String = objProc.StandardOutput.ReadToEnd() & objProc.StandardError.ReadToEnd()
+        Dim strOut As Threading.Tasks.Task(Of String) = objProc.StandardOutput.ReadToEndAsync()
+        Dim strErr As Threading.Tasks.Task(Of String) = objProc.StandardError.ReadToEndAsync()
         If Not objProc.WaitForExit(intWaitMs) Then objProc.Kill()
-        Return strOut
+        Return strOut.Result & strErr.Result
     End Function
 
     ''' <summary>Copies the programs of the test folder into an app folder, for a child process.</summary>
