@@ -4,7 +4,8 @@ Module Launcher
 
     ''' <summary>
     ''' PATCHX2: PatchX2.exe in this process. RUNEXT args: cmd.RunEXT with the rest of the command
-    ''' line. ADDFILE file: frmAddFile's Add. Else the routines of cmd that RunEXT's commands call behind its online-activation
+    ''' line. ADDFILE file [pfx password]: frmAddFile's Add (with the own certificate as Sub Main reads it
+    ''' from XSetting/XCer). Else the routines of cmd (or mdlLorbeto) that RunEXT's commands call behind its online-activation
     ''' gate, each as a name and its arguments, several separated by ";". Message boxes are
     ''' answered with OK and written to the console.
     ''' </summary>
@@ -22,6 +23,7 @@ Module Launcher
         ElseIf args(0) = "ADDFILE" Then
             ' frmAddFile as the user fills it: first partner, its first document, the file
             ' args(1) of the app folder; then Add (AddQueuedList uses Application.StartupPath).
+            If args.Length > 2 Then cerfileconfig = args(2) : cerpasswordconfig = args(3)
             Dim frm As New frmAddFile
             frm.Show()
             Application.DoEvents()
@@ -32,7 +34,7 @@ Module Launcher
         Else
             For Each strCall As String In Split(Join(args, vbLf), vbLf & ";" & vbLf)
                 Dim strArgs() As String = Split(strCall, vbLf)
-                Dim method As MethodInfo = GetType(cmd).GetMethod(strArgs(0), BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+                Dim method As MethodInfo = If(GetType(cmd).GetMethod(strArgs(0), BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static), GetType(mdlLorbeto).GetMethod(strArgs(0)))
                 method.Invoke(Nothing, method.GetParameters().Select(Function(p) Convert.ChangeType(strArgs(p.Position + 1), p.ParameterType)).ToArray())
             Next
         End If

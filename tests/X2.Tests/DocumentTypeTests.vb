@@ -116,6 +116,37 @@ Public Class DocumentTypeTests
         Assert.Single(Directory.GetFiles(Path.Combine(strApp, "History"), "edix2_DOKPIB15_*"))
     End Sub
 
+    <Fact>
+    Public Sub AddRefusesMistakesAndQueuesNothing()
+        Dim strApp As String = OutboundFolder("F5EDI01")
+        File.Copy(Path.Combine(strApp, "DOKPIB15.TXT"), Path.Combine(strApp, "OTHER.TXT"))
+        Dim frm As New frmAddFile
+        frm.Show()
+        Application.DoEvents()
+        Using answer As New MsgBoxAnswer
+            frm.cmdAdd.PerformClick()
+            frm.fileList.SelectedItem = "DOKPIB15.TXT"
+            frm.cmdAdd.PerformClick()
+            frm.cboPartner.SelectedIndex = 0
+            frm.cmdAdd.PerformClick()
+            frm.cboDocument.SelectedIndex = 0
+            frm.fileList.SelectedItem = "OTHER.TXT"
+            frm.cmdAdd.PerformClick()
+            Assert.Equal({"You must specify filename.", "You must select trading partner.", "You must specify document name.", "File Invalid"}, answer.Texts)
+        End Using
+        frm.Close()
+        ' AddQueuedList's own checks need the app folder as Application.StartupPath: a missing MAP
+        ' (reported only into a status file, which the form does not name), no relationship (logged).
+        File.Move(Path.Combine(strApp, "DOKPIB15.MAP"), Path.Combine(strApp, "DOKPIB15.MAP.OFF"))
+        Dim strOut As String = Run("mono", "X2.Launcher.exe ADDFILE DOKPIB15.TXT", strApp)
+        File.Move(Path.Combine(strApp, "DOKPIB15.MAP.OFF"), Path.Combine(strApp, "DOKPIB15.MAP"))
+        Sql("DELETE FROM XRelationship")
+        strOut &= Run("mono", "X2.Launcher.exe AddQueuedList PARTNER1 ""Dokumen PIB [DOKPIB15]"" DOKPIB15.TXT """" """"", strApp)
+        Assert.Equal("", strOut)
+        Assert.Equal("CEK VALIDITAS DOKUMEN", Scalar("SELECT log_action FROM XLog"))
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XTransaction"))
+    End Sub
+
     ''' <summary>Writes the program's own envelope (ChkUseCert) of the text as a stored transaction file and its row.</summary>
     Private Shared Sub StoreTransaction(ByVal strLocalname As String, ByVal strAPRF As String, ByVal strType As String, ByVal strStatus As String, ByVal strText As String)
         Dim strFile As String = "Doc\20240106\" & strAPRF & "\" & strType & "0000000001.DAT"
