@@ -208,11 +208,54 @@ Public Class DocumentTypeTests
         Assert.Equal("Received", Items(frm, "lvReceived")(0).SubItems(6).Text)
     End Sub
 
+    ''' <summary>Copies a certificate of the test data into the app folder's cer folder.</summary>
+    Private Shared Sub CopyCer(ByVal strApp As String, ByVal strFile As String)
+        Directory.CreateDirectory(Path.Combine(strApp, "cer"))
+        File.Copy(Path.Combine(TestBin, "Data", strFile), Path.Combine(strApp, "cer", strFile))
+    End Sub
+
+    ''' <summary>
+    ''' Add with certificates (XPartner.usecert '1'): signed with an own .pfx made now, encrypted for
+    ''' the partner's partner.cer; the partner, holding partner.pfx, then views and translates it.
+    ''' </summary>
+    <Fact>
+    Public Sub AddWithCertificatesIsViewedAndTranslatedByThePartner()
+        Dim strApp As String = OutboundFolder("F5EDI02")
+        CopyCer(strApp, "partner.cer")
+        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout own.key -out own.pem -days 30 -subj /CN=F5", strApp)
+        Run("openssl", "pkcs12 -export -legacy -in own.pem -inkey own.key -out cer/own.pfx -passout pass:ownpass", strApp)
+        Run("openssl", "x509 -in own.pem -outform DER -out own.cer", strApp)
+        Sql("INSERT INTO XCer (filenamex, namecertificate) VALUES ('partner.cer', 'PARTNERCER')")
+        Sql("UPDATE XPartner SET usecert = '1', cername = 'PARTNERCER'")
+        Dim strOut As String = Run("mono", "X2.Launcher.exe ADDFILE DOKPIB15.TXT own.pfx ownpass", strApp)
+        Dim strFile As String = CStr(Scalar("SELECT filename FROM XTransaction WHERE status = 'Queued'"))
+        Assert.True(strFile IsNot Nothing, strOut & File.ReadAllText(Path.Combine(strApp, "errlog")))
+
+        Dim strReceiver As String = DocFolder("F5EDI03")
+        CopyCer(strReceiver, "partner.pfx")
+        File.Copy(Path.Combine(strApp, "own.cer"), Path.Combine(strReceiver, "cer", "own.cer"))
+        Sql("INSERT INTO XCer (filenamex, namecertificate) VALUES ('own.cer', 'SENDERCER')")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert, cername) VALUES ('F5EDI02', 'SENDER', '1', '0', 'SENDERCER')")
+        cerfileconfig = "partner.pfx"
+        cerpasswordconfig = "secret"
+        StoreTransaction("SENDER", "DOKPIB15", "RX", "Received", "")
+        File.Copy(Path.Combine(strApp, strFile.Replace("\", "/")), Path.Combine(strReceiver, "Doc/20240106/DOKPIB15/RX0000000001.DAT"), True)
+        Sql("UPDATE XPartner SET usecert = '1'")
+        Dim frm As New frmReceived
+        frm.Show()
+        Items(frm, "lvReceived")(0).Selected = True
+        ViewText(frm.cmdView)
+        Dim strEdifact As String = X2.My.MyProject.Forms.frmInfo.strEdifact
+        Assert.StartsWith("UNB+UNOA:2+X2+PARTNER+20240105+D5DOC00001'", strEdifact)
+        Assert.True(validate_sign(strEdifact, "own.cer", "", X2.My.MyProject.Forms.frmInfo.strSignature))
+        frm.cmdTranslate.PerformClick()
+        Assert.Equal("Translated", Items(frm, "lvReceived")(0).SubItems(6).Text)
+    End Sub
+
     <Fact>
     Public Sub ValidateSignAcceptsPartnersSignatureAndRefusesTamperedText()
         Dim strApp As String = DocFolder("D5EDI08")
-        Directory.CreateDirectory(Path.Combine(strApp, "cer"))
-        File.Copy(Path.Combine(TestBin, "Data", "partner.cer"), Path.Combine(strApp, "cer", "partner.cer"))
+        CopyCer(strApp, "partner.cer")
         Dim objCert As New Chilkat.Cert
         objCert.LoadPfxFile(Path.Combine(TestBin, "Data", "partner.pfx"), "secret")
         Dim objRsa As New Chilkat.Rsa
