@@ -86,6 +86,20 @@ Public Class HubTests
     End Sub
 
     <Fact>
+    Public Sub TamperedDocumentIsReceivedAsSignatureNotValid()
+        StartHub("F5EDI11", "F5EDI12")
+        Dim strA As String = NewApp("F5EDI11")
+        AddPartner("F5EDI12", "Bravo", "S")
+        Dim strContent As String = Queue("F5EDI12", "Bravo", "SNRF1")
+        File.WriteAllText(Path.Combine(strA, "SNRF1.EDI"), strContent.Substring(0, 40) & If(strContent(40) = "0"c, "1", "0") & strContent.Substring(41))
+        Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
+        NewApp("F5EDI12")
+        AddPartner("F5EDI11", "Alpha", "R")
+        Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
+        Assert.Equal("Signature Not valid", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'R'"))
+    End Sub
+
+    <Fact>
     Public Sub UnknownEdinumberFailsLoginAndSendsNothing()
         StartHub("H4EDI01")
         NewApp("H4EDI09")
