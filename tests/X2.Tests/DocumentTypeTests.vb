@@ -116,6 +116,37 @@ Public Class DocumentTypeTests
         Assert.Single(Directory.GetFiles(Path.Combine(strApp, "History"), "edix2_DOKPIB15_*"))
     End Sub
 
+    <Fact>
+    Public Sub AddRefusesMistakesAndQueuesNothing()
+        Dim strApp As String = OutboundFolder("F5EDI01")
+        File.Copy(Path.Combine(strApp, "DOKPIB15.TXT"), Path.Combine(strApp, "OTHER.TXT"))
+        Dim frm As New frmAddFile
+        frm.Show()
+        Application.DoEvents()
+        Using answer As New MsgBoxAnswer
+            frm.cmdAdd.PerformClick()
+            frm.fileList.SelectedItem = "DOKPIB15.TXT"
+            frm.cmdAdd.PerformClick()
+            frm.cboPartner.SelectedIndex = 0
+            frm.cmdAdd.PerformClick()
+            frm.cboDocument.SelectedIndex = 0
+            frm.fileList.SelectedItem = "OTHER.TXT"
+            frm.cmdAdd.PerformClick()
+            Assert.Equal({"You must specify filename.", "You must select trading partner.", "You must specify document name.", "File Invalid"}, answer.Texts)
+        End Using
+        frm.Close()
+        ' AddQueuedList's own checks need the app folder as Application.StartupPath: a missing MAP
+        ' (reported only into a status file, which the form does not name), no relationship (logged).
+        File.Move(Path.Combine(strApp, "DOKPIB15.MAP"), Path.Combine(strApp, "DOKPIB15.MAP.OFF"))
+        Dim strOut As String = Run("mono", "X2.Launcher.exe ADDFILE DOKPIB15.TXT", strApp)
+        File.Move(Path.Combine(strApp, "DOKPIB15.MAP.OFF"), Path.Combine(strApp, "DOKPIB15.MAP"))
+        Sql("DELETE FROM XRelationship")
+        strOut &= Run("mono", "X2.Launcher.exe AddQueuedList PARTNER1 ""Dokumen PIB [DOKPIB15]"" DOKPIB15.TXT """" """"", strApp)
+        Assert.Equal("", strOut)
+        Assert.Equal("CEK VALIDITAS DOKUMEN", Scalar("SELECT log_action FROM XLog"))
+        Assert.Equal(0L, Scalar("SELECT count(*) FROM XTransaction"))
+    End Sub
+
     ''' <summary>Writes the program's own envelope (ChkUseCert) of the text as a stored transaction file and its row.</summary>
     Friend Shared Sub StoreTransaction(ByVal strLocalname As String, ByVal strAPRF As String, ByVal strType As String, ByVal strStatus As String, ByVal strText As String)
         Dim strFile As String = "Doc\20240106\" & strAPRF & "\" & strType & "0000000001.DAT"
@@ -177,11 +208,54 @@ Public Class DocumentTypeTests
         Assert.Equal("Received", Items(frm, "lvReceived")(0).SubItems(6).Text)
     End Sub
 
+    ''' <summary>Copies a certificate of the test data into the app folder's cer folder.</summary>
+    Private Shared Sub CopyCer(ByVal strApp As String, ByVal strFile As String)
+        Directory.CreateDirectory(Path.Combine(strApp, "cer"))
+        File.Copy(Path.Combine(TestBin, "Data", strFile), Path.Combine(strApp, "cer", strFile))
+    End Sub
+
+    ''' <summary>
+    ''' Add with certificates (XPartner.usecert '1'): signed with an own .pfx made now, encrypted for
+    ''' the partner's partner.cer; the partner, holding partner.pfx, then views and translates it.
+    ''' </summary>
+    <Fact>
+    Public Sub AddWithCertificatesIsViewedAndTranslatedByThePartner()
+        Dim strApp As String = OutboundFolder("F5EDI02")
+        CopyCer(strApp, "partner.cer")
+        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout own.key -out own.pem -days 30 -subj /CN=F5", strApp)
+        Run("openssl", "pkcs12 -export -legacy -in own.pem -inkey own.key -out cer/own.pfx -passout pass:ownpass", strApp)
+        Run("openssl", "x509 -in own.pem -outform DER -out own.cer", strApp)
+        Sql("INSERT INTO XCer (filenamex, namecertificate) VALUES ('partner.cer', 'PARTNERCER')")
+        Sql("UPDATE XPartner SET usecert = '1', cername = 'PARTNERCER'")
+        Dim strOut As String = Run("mono", "X2.Launcher.exe ADDFILE DOKPIB15.TXT own.pfx ownpass", strApp)
+        Dim strFile As String = CStr(Scalar("SELECT filename FROM XTransaction WHERE status = 'Queued'"))
+        Assert.True(strFile IsNot Nothing, strOut & File.ReadAllText(Path.Combine(strApp, "errlog")))
+
+        Dim strReceiver As String = DocFolder("F5EDI03")
+        CopyCer(strReceiver, "partner.pfx")
+        File.Copy(Path.Combine(strApp, "own.cer"), Path.Combine(strReceiver, "cer", "own.cer"))
+        Sql("INSERT INTO XCer (filenamex, namecertificate) VALUES ('own.cer', 'SENDERCER')")
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert, cername) VALUES ('F5EDI02', 'SENDER', '1', '0', 'SENDERCER')")
+        cerfileconfig = "partner.pfx"
+        cerpasswordconfig = "secret"
+        StoreTransaction("SENDER", "DOKPIB15", "RX", "Received", "")
+        File.Copy(Path.Combine(strApp, strFile.Replace("\", "/")), Path.Combine(strReceiver, "Doc/20240106/DOKPIB15/RX0000000001.DAT"), True)
+        Sql("UPDATE XPartner SET usecert = '1'")
+        Dim frm As New frmReceived
+        frm.Show()
+        Items(frm, "lvReceived")(0).Selected = True
+        ViewText(frm.cmdView)
+        Dim strEdifact As String = X2.My.MyProject.Forms.frmInfo.strEdifact
+        Assert.StartsWith("UNB+UNOA:2+X2+PARTNER+20240105+D5DOC00001'", strEdifact)
+        Assert.True(validate_sign(strEdifact, "own.cer", "", X2.My.MyProject.Forms.frmInfo.strSignature))
+        frm.cmdTranslate.PerformClick()
+        Assert.Equal("Translated", Items(frm, "lvReceived")(0).SubItems(6).Text)
+    End Sub
+
     <Fact>
     Public Sub ValidateSignAcceptsPartnersSignatureAndRefusesTamperedText()
         Dim strApp As String = DocFolder("D5EDI08")
-        Directory.CreateDirectory(Path.Combine(strApp, "cer"))
-        File.Copy(Path.Combine(TestBin, "Data", "partner.cer"), Path.Combine(strApp, "cer", "partner.cer"))
+        CopyCer(strApp, "partner.cer")
         Dim objCert As New Chilkat.Cert
         objCert.LoadPfxFile(Path.Combine(TestBin, "Data", "partner.pfx"), "secret")
         Dim objRsa As New Chilkat.Rsa
