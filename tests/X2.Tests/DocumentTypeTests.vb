@@ -158,16 +158,9 @@ Public Class DocumentTypeTests
     ''' <summary>Presses the button, then closes the frmInfo dialog it opens and returns the text it showed.</summary>
     Private Shared Function ViewText(ByVal cmdView As Button) As String
         Dim strText As String = Nothing
-        Dim tmrClose As New Timer With {.Interval = 50}
-        AddHandler tmrClose.Tick, Sub()
-                                      If X2.My.MyProject.Forms.frmInfo.Visible Then
-                                          strText = X2.My.MyProject.Forms.frmInfo.rtbInfo.Text
-                                          X2.My.MyProject.Forms.frmInfo.Close()
-                                      End If
-                                  End Sub
-        tmrClose.Start()
-        cmdView.PerformClick()
-        tmrClose.Stop()
+        Using dlg As New OnDialog(Of frmInfo)(Sub(info) strText = info.rtbInfo.Text)
+            cmdView.PerformClick()
+        End Using
         Return strText
     End Function
 

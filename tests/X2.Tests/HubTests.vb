@@ -199,14 +199,7 @@ Public Class HubTests
         Dim frm As New frmabt
         frm.Show()
         Dim strHistory As String = Nothing
-        Using tmrClose As New Timer With {.Interval = 50}
-            AddHandler tmrClose.Tick, Sub()
-                                          If X2.My.MyProject.Forms.FrmHistoryUpdate.Visible Then
-                                              strHistory = X2.My.MyProject.Forms.FrmHistoryUpdate.lblHistory.Text
-                                              X2.My.MyProject.Forms.FrmHistoryUpdate.Close()
-                                          End If
-                                      End Sub
-            tmrClose.Start()
+        Using dlg As New OnDialog(Of FrmHistoryUpdate)(Sub(history) strHistory = history.lblHistory.Text)
             frm.Button2.PerformClick()
         End Using
         Assert.Contains(lastupdate, strHistory)

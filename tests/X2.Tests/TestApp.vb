@@ -67,4 +67,40 @@ Module TestApp
         CopyPrograms(strFolder)
         Return Run("mono", "X2.Launcher.exe " & strArgs, strFolder)
     End Function
+
+    ''' <summary>
+    ''' Runs an action on the modal dialog of type T once it is shown, then closes it if still
+    ''' open. Dispose rethrows what failed inside, or fails if the dialog never showed.
+    ''' </summary>
+    Public Class OnDialog(Of T As Form)
+        Implements IDisposable
+        Private WithEvents tmrWait As New Timer With {.Interval = 50}
+        Private ReadOnly m_Action As Action(Of T)
+        Private m_Shown As Boolean
+        Private m_Error As Exception
+
+        Public Sub New(ByVal act As Action(Of T))
+            m_Action = act
+            tmrWait.Start()
+        End Sub
+
+        Private Sub tmrWait_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWait.Tick
+            Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+            If frm Is Nothing Then Exit Sub
+            tmrWait.Stop()
+            m_Shown = True
+            Try
+                m_Action(frm)
+            Catch ex As Exception
+                m_Error = ex
+            End Try
+            If frm.Visible Then frm.Close()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrWait.Stop()
+            If m_Error IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, m_Error)
+            Assert.True(m_Shown, GetType(T).Name & " was not shown")
+        End Sub
+    End Class
 End Module
