@@ -188,9 +188,7 @@ Public Class ManagementTests
         Directory.CreateDirectory(strCer)
         Run("ln", "-s """ & strCer & """ cer", strApp)
         Dim strName As String = "M8" & Guid.NewGuid().ToString("N")
-        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 365 -subj ""/C=ID/O=M8 Org/CN=M8 Test""", strApp)
-        Run("openssl", "x509 -in c.pem -outform DER -out " & strName & ".cer", strApp)
-        Run("openssl", "pkcs12 -export -legacy -in c.pem -inkey k.pem -passout pass:secret -out " & strName & ".pfx", strApp)
+        MakeCertificate(strApp, strName, "secret", "/C=ID/O=M8 Org/CN=M8 Test")
         Dim frm As frmCertificate = X2.My.MyProject.Forms.frmCertificate
         frm.Show()
         Try

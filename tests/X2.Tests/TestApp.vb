@@ -62,6 +62,13 @@ Module TestApp
         Next
     End Sub
 
+    ''' <summary>A self-signed certificate made with openssl: strName.cer (DER) and strName.pfx (legacy, as Mono reads it) in the folder.</summary>
+    Public Sub MakeCertificate(ByVal strFolder As String, ByVal strName As String, ByVal strPassword As String, ByVal strSubject As String)
+        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 365 -subj """ & strSubject & """", strFolder)
+        Run("openssl", "x509 -in c.pem -outform DER -out " & strName & ".cer", strFolder)
+        Run("openssl", "pkcs12 -export -legacy -in c.pem -inkey k.pem -passout pass:" & strPassword & " -out " & strName & ".pfx", strFolder)
+    End Sub
+
     ''' <summary>Runs X2.Launcher with the arguments in a child process started in the app folder.</summary>
     Public Function Launch(ByVal strFolder As String, ByVal strArgs As String) As String
         CopyPrograms(strFolder)
