@@ -461,14 +461,14 @@ Public Class ManagementTests
     End Sub
 
     <Fact>
-    Public Sub ManualEntryHandsTheShippedFileToTheOpener()
+    Public Sub ManualEntryFindsTheShippedFile()
         ' The entry opens StartupPath\<manual>: in the test host that is the host's folder.
         Dim strManual As String = "User Manual Aplikasi eXpert eXchange (X2).chm"
         File.Copy(Path.Combine(TestBin, strManual), Path.Combine(Application.StartupPath, strManual), True)
         Try
             X2.My.MyProject.Forms.mdiMain.ManualToolStripMenuItem.PerformClick()
         Catch ex As ComponentModel.Win32Exception
-            ' Without a desktop opener (xdg-open) Mono tries to run the file itself.
+            ' Mono 6.8 on Linux refuses to shell-open a document (5, Access denied); a missing file would be 2.
             Assert.NotEqual(2, ex.NativeErrorCode)
         Finally
             File.Delete(Path.Combine(Application.StartupPath, strManual))
