@@ -39,9 +39,7 @@ Public Class HubTests
 
     ''' <summary>Switches X2 back to an app folder made earlier by NewApp.</summary>
     Private Sub UseAppFolder(ByVal strFolder As String, ByVal strEdinumber As String)
-        closeConn()
-        appPath = strFolder
-        conn = Activator.CreateInstance(conn.GetType(), "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFolder & "\XData.ext")
+        UseFolder(strFolder)
         myEdinumber = strEdinumber
         ChDir(appPath)
     End Sub

@@ -10,11 +10,16 @@ Module TestApp
         Directory.CreateDirectory(strFolder)
         Run("sqlite3", """" & Path.Combine(strFolder, "XData.ext") & """ "".read " & Path.Combine(TestBin, "XData.sql") & """", strFolder)
         File.WriteAllText(Path.Combine(strFolder, "errlog"), "")
+        UseFolder(strFolder)
+        Return strFolder
+    End Function
+
+    ''' <summary>Points X2's appPath and connection at an app folder.</summary>
+    Public Sub UseFolder(ByVal strFolder As String)
         closeConn()
         appPath = strFolder
         conn = Activator.CreateInstance(conn.GetType(), "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFolder & "\XData.ext")
-        Return strFolder
-    End Function
+    End Sub
 
     ''' <summary>The rows and settings that offline activation leaves: XSetting, XModule, flg "0".</summary>
     Public Sub Activate(ByVal strEdinumber As String, Optional ByVal strServer As String = "127.0.0.1:1")
