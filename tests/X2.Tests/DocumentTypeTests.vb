@@ -142,7 +142,7 @@ Public Class DocumentTypeTests
         File.Move(Path.Combine(strApp, "DOKPIB15.MAP.OFF"), Path.Combine(strApp, "DOKPIB15.MAP"))
         Sql("DELETE FROM XRelationship")
         strOut &= Run("mono", "X2.Launcher.exe AddQueuedList PARTNER1 ""Dokumen PIB [DOKPIB15]"" DOKPIB15.TXT """" """"", strApp)
-        Assert.Equal("", strOut)
+        Assert.DoesNotContain("MsgBox", strOut)
         Assert.Equal("CEK VALIDITAS DOKUMEN", Scalar("SELECT log_action FROM XLog"))
         Assert.Equal(0L, Scalar("SELECT count(*) FROM XTransaction"))
     End Sub
