@@ -50,6 +50,7 @@ Private Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" _
 
         Return True
 error_handler:
+        FileClose(FF)
         Return False
     End Function
 
@@ -84,6 +85,7 @@ error_handler:
 
         Return True
 error_handler:
+        FileClose(FF)
         Return False
     End Function
     ''' <summary>
@@ -105,7 +107,9 @@ error_handler:
         Optional ByVal OutputInHex As Boolean = False) As String
         Dim R() As Byte = Encoding.Unicode.GetBytes(Text)
         Me.EncryptByte(R, Key)
-        Dim FF As String = Encoding.Unicode.GetString(R)
+        Dim C(R.Length \ 2 - 1) As Char
+        System.Buffer.BlockCopy(R, 0, C, 0, R.Length)
+        Dim FF As String = New String(C)
         If OutputInHex Then
             FF = EnHex(FF)
         End If
@@ -121,7 +125,8 @@ error_handler:
     Public Function DecryptString(ByVal Text As String, Optional ByVal Key As String = "", _
             Optional ByVal IsTextInHex As Boolean = False) As String
         If IsTextInHex Then Text = DeHex(Text)
-        Dim R() As Byte = Encoding.Unicode.GetBytes(Text)
+        Dim R(Text.Length * 2 - 1) As Byte
+        System.Buffer.BlockCopy(Text.ToCharArray(), 0, R, 0, R.Length)
         Me.DecryptByte(R, Key)
         Return Encoding.Unicode.GetString(R)
     End Function
@@ -140,7 +145,7 @@ error_handler:
 
         If Len(Key) > 0 Then Me.Key = Key
 
-        System.Buffer.BlockCopy(m_sBox, 0, SBox, 0, 512)
+        System.Buffer.BlockCopy(m_sBox, 0, SBox, 0, System.Buffer.ByteLength(m_sBox))
         lMax = UBound(byteArray) + 1
         j = lMax
         For i = 0 To lMax - 1
@@ -170,7 +175,7 @@ error_handler:
             m_Key = Value
 
             Dim K() As Byte = Encoding.Unicode.GetBytes(m_Key)
-            Dim lLen As Long: lLen = Len(m_Key)
+            Dim lLen As Long: lLen = K.Length
 
             Dim i As Long, iPos As Long, iSwap As Byte
 
@@ -204,19 +209,19 @@ error_handler:
         Else
             i = Len(StringData)
         End If
-        If i + hiByte > hiBound Then
+        If i * 2 + hiByte > hiBound Then
             hiBound = hiBound + 1024
             ReDim Preserve byteArray(hiBound)
         End If
-        CopyMemory(VarPtr(byteArray(hiByte)), StringData, i)
-        hiByte = hiByte + i
+        System.Buffer.BlockCopy(StringData.ToCharArray(), 0, byteArray, CInt(hiByte), CInt(i * 2))
+        hiByte = hiByte + i * 2
     End Sub
 
     Private Function DeHex(ByVal Data As String) As String
         Reset()
         Dim i As Double
-        For i = 1 To Len(Data) Step 2
-            Append(Chr(Val("&H" & Mid(Data, i, 2))), 0)
+        For i = 1 To Len(Data) Step 4
+            Append(ChrW(CInt(Val("&H" & Mid(Data, i, 4))) And &HFFFF), 0)
         Next i
         DeHex = GData
         Reset()
@@ -226,8 +231,8 @@ error_handler:
         Reset()
         Dim i As Double, KeyStr As String
         For i = 1 To Len(Data)
-            KeyStr = Hex$(Asc(Mid(Data, i, 1)))
-            If Len(KeyStr) < 2 Then KeyStr = "0" & KeyStr
+            KeyStr = Hex$(AscW(Mid(Data, i, 1)))
+            If Len(KeyStr) < 4 Then KeyStr = KeyStr.PadLeft(4, "0"c)
             Append(KeyStr)
         Next i
         EnHex = GData
@@ -252,8 +257,9 @@ error_handler:
     Private Property GData() As String
         Get
             Dim byteString As String
-            byteString = Space(hiByte)
-            CopyMemory(byteString, VarPtr(byteArray(0)), hiByte)
+            Dim C(CInt(hiByte \ 2) - 1) As Char
+            System.Buffer.BlockCopy(byteArray, 0, C, 0, CInt(hiByte))
+            byteString = New String(C)
             GData = byteString
         End Get
 
