@@ -87,7 +87,7 @@ Partial Public Class FrmParser
                                 'OPEN PATH
                                 fFixedName = PATHText & FlatFileName
                                 If File.Exists(fFixedName) Then
-                                    Dim sr As StreamReader = New StreamReader(fFixedName)
+                                    Using sr As StreamReader = New StreamReader(fFixedName)
                                     ' Peek returns -1 only at end of stream, so every line is
                                     ' read, including empty ones.
                                     While sr.Peek <> -1
@@ -199,8 +199,9 @@ Partial Public Class FrmParser
                                                         While InStr(CONTENTText, "*") > 0
                                                             j = j + 1
                                                             IdentifierLength = CONTENTText.Substring(0, InStr(CONTENTText, "*") - 1)
-                                                            CONTENTText = CONTENTText.Substring(InStr(CONTENTText, "*") + 1, CONTENTText.Length - InStr(CONTENTText, "*"))
-                                                            isiFixedName = isiFixedName.Substring(CInt(IdentifierLength) + 1, isiFixedName.Length - CInt(IdentifierLength))
+                                                            CONTENTText = CONTENTText.Substring(InStr(CONTENTText, "*"), CONTENTText.Length - InStr(CONTENTText, "*"))
+                                                            LayerChild = isiFixedName.Substring(0, CInt(IdentifierLength))
+                                                            isiFixedName = isiFixedName.Substring(CInt(IdentifierLength), isiFixedName.Length - CInt(IdentifierLength))
                                                             child1 = doc.CreateElement("field" & j)
                                                             child.AppendChild(child1)
                                                             child1.AppendChild(doc.CreateTextNode(LayerChild))
@@ -214,6 +215,8 @@ Partial Public Class FrmParser
                                     ' file is no longer held open by this method.
                                     sr.Close()
                                     sr.Dispose()
+                                    End Using
+                                    PindahFile(FlatFileName, PATHText, PATHText & "HISTORY")
                                     ' ImportNode makes a deep copy owned by rootDocXML's document.
                                     ' This is needed because doc is a separate XmlDocument and its
                                     ' nodes cannot be appended there directly.
@@ -249,6 +252,8 @@ Partial Public Class FrmParser
                                 atribut.InnerText = FlatFileName
                                 root.SetAttributeNode(atribut)
                                 doc.AppendChild(root)
+                                child = root
+                                subchild = Nothing
 
                                 ' Memo1, a form text box, serves as a buffer. The file is read
                                 ' into it whole, the original is deleted, and the text is written
@@ -266,7 +271,7 @@ Partial Public Class FrmParser
                                 fDelimitedName = PATHText & FlatFileName
                                 If File.Exists(fDelimitedName) Then
                                     'read file
-                                    Dim sr As StreamReader = New StreamReader(fDelimitedName)
+                                    Using sr As StreamReader = New StreamReader(fDelimitedName)
                                     While sr.Peek <> -1
                                         'get isi file
                                         j = 0
@@ -327,18 +332,18 @@ Partial Public Class FrmParser
                                                     child1 = doc.CreateElement("unknownfield")
                                                 End Try
 
-                                                ' These segment tags assume an earlier PO1 line has
-                                                ' already set subchild. All other tags go straight
-                                                ' under the current record element.
+                                                ' These segment tags go under the sub-record of the
+                                                ' last PO1 line. Before any PO1, and for all other
+                                                ' tags, they go straight under the current record element.
                                                 If isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PO1" Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "CTP" Then
+                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "CTP" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PID" Then
+                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PID" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PO4" Then
+                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PO4" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "SDQ" Then
+                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "SDQ" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
                                                 Else
                                                     child.AppendChild(child1)
@@ -373,11 +378,12 @@ Partial Public Class FrmParser
                                     ' file, because an open StreamReader keeps the file locked.
                                     sr.Close()
                                     sr.Dispose()
+                                    End Using
 
                                     ' PindahFile receives the file name, the source folder and the
                                     ' HISTORY folder under that source folder.
                                     PindahFile(FlatFileName, PATHText, PATHText & "HISTORY")
-                                    rootDocXML.AppendChild(doc.DocumentElement)
+                                    rootDocXML.AppendChild(rootDocXML.OwnerDocument.ImportNode(doc.DocumentElement, True))
                                 End If
 
                             End If
