@@ -17,22 +17,22 @@ Partial Public Class FrmParser
             StrSubPath = ""
 
             ' Only a separator after the first character matches, so a name with a leading
-            ' separator is left whole. Segments are joined with no separator: "a\b\c.xml" gives
-            ' StrSubPath "ab" and GlobalFile "c.xml".
+            ' separator is left whole. Each segment keeps a trailing separator: "a\b\c.xml" gives
+            ' StrSubPath "a\b\" and GlobalFile "c.xml".
             While GlobalFile.IndexOf("\") > 0
-                StrSubPath = StrSubPath & GlobalFile.Substring(0, GlobalFile.IndexOf("\"))
+                StrSubPath = StrSubPath & GlobalFile.Substring(0, GlobalFile.IndexOf("\")) & "\"
                 GlobalFile = GlobalFile.Substring((GlobalFile.IndexOf("\") + 1), (GlobalFile.Length - GlobalFile.IndexOf("\")) - 1)
             End While
 
 
             While GlobalFile.IndexOf("/") > 0
-                StrSubPath = StrSubPath & GlobalFile.Substring(0, GlobalFile.IndexOf("/"))
+                StrSubPath = StrSubPath & GlobalFile.Substring(0, GlobalFile.IndexOf("/")) & "/"
                 GlobalFile = GlobalFile.Substring((GlobalFile.IndexOf("/") + 1), (GlobalFile.Length - GlobalFile.IndexOf("/")) - 1)
             End While
 
             RandomFileName = ""
-            ' With GlobalPath "D:\in" and file "a\b\c.xml", PATHText becomes "D:\in\ab\" once the
-            ' trailing separator is added below, and the function returns "c.xml".
+            ' With GlobalPath "D:\in" and file "a\b\c.xml", PATHText becomes "D:\in\a\b\", and the
+            ' function returns "c.xml".
             PATHText = GlobalPath & "\" & StrSubPath
 
             ' The style of the trailing separator follows the first separator found; "\" wins
@@ -83,14 +83,14 @@ L0:
             StrSubPath = ""
 
             ' This is the same segment stripping as in getRandomFileName, so StrSubPath here also
-            ' holds the folder names run together.
+            ' holds the folder names, each followed by its separator.
             While FileName.IndexOf("\") > 0
-                StrSubPath = StrSubPath & FileName.Substring(0, FileName.IndexOf("\"))
+                StrSubPath = StrSubPath & FileName.Substring(0, FileName.IndexOf("\")) & "\"
                 FileName = FileName.Substring((FileName.IndexOf("\") + 1), (FileName.Length - FileName.IndexOf("\")) - 1)
             End While
 
             While FileName.IndexOf("/") > 0
-                StrSubPath = StrSubPath & FileName.Substring(0, FileName.IndexOf("/"))
+                StrSubPath = StrSubPath & FileName.Substring(0, FileName.IndexOf("/")) & "/"
                 FileName = FileName.Substring((FileName.IndexOf("/") + 1), (FileName.Length - FileName.IndexOf("/")) - 1)
             End While
 
@@ -100,16 +100,16 @@ L0:
             monthText = TItem.Month
             dayText = TItem.Day
 
-            ' Parts are not zero-padded, so day 5 and month 3 give "53" followed by the year.
-            ' Different dates can therefore produce the same string.
-            tmpDateString = dayText & monthText & yearText
+            ' Parts are zero-padded, so day 5 and month 3 give "0503" followed by the year.
+            ' Different dates therefore produce different strings.
+            tmpDateString = dayText.ToString("00") & monthText.ToString("00") & yearText.ToString("0000")
             hourText = TItem.Hour
             minText = TItem.Minute
             secondText = TItem.Second
             milisecondText = TItem.Millisecond
 
-            ' With 9 hours, 7 minutes, 3 seconds and 45 ms, the result is "97345".
-            tmpTimeString = hourText & minText & secondText & milisecondText
+            ' With 9 hours, 7 minutes, 3 seconds and 45 ms, the result is "090703045".
+            tmpTimeString = hourText.ToString("00") & minText.ToString("00") & secondText.ToString("00") & milisecondText.ToString("000")
 
             ' For "report.xml" and ExtName "done", the name is "report.xml.<date>.<time>.done".
             ' The original extension is kept.
