@@ -319,7 +319,11 @@ Partial Public Class FrmParser
                                                                     ' Takes the first FixLengthText characters, so a
                                                                     ' longer value is cut to the column width: "ABCDEFG"
                                                                     ' at width 5 gives "ABCDE".
-                                                                    SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                    If FixLengthText <= ElementTextInDocFromXSL.Length Then
+                                                                        SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                    Else
+                                                                        SelText1 = ElementTextInDocFromXSL
+                                                                    End If
 
                                                                     TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                     Do While TmpFixLengthText < FixLengthText
@@ -437,7 +441,7 @@ Partial Public Class FrmParser
 
                                                                                         ' The row value is cut to the first FixLengthText
                                                                                         ' characters. At width 4, "123456" becomes "1234".
-                                                                                        SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                                        SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                                         TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                                         Do While TmpFixLengthText < FixLengthText
@@ -516,7 +520,7 @@ Partial Public Class FrmParser
                                                                                         SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
                                                                                     End If
 
-                                                                                    TmpFixLengthText = ElementTextInDocFromXSL.Length
+                                                                                    TmpFixLengthText = SelText1.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
                                                                                         SelText1 = SelText1 + " "
                                                                                         TmpFixLengthText = TmpFixLengthText + 1
@@ -599,7 +603,7 @@ Partial Public Class FrmParser
 
                                                                                     ' Cuts the row value to the width, so "ABCDEFG" at
                                                                                     ' width 5 gives "ABCDE".
-                                                                                    SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                                    SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                                     TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
@@ -650,7 +654,7 @@ Partial Public Class FrmParser
 
                                                                                 ' The document-level value is cut to the column
                                                                                 ' width.
-                                                                                SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                                SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                                 TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                                 Do While TmpFixLengthText < FixLengthText
@@ -757,7 +761,7 @@ Partial Public Class FrmParser
 
                                                                                     ' The row value is cut to the width, for example
                                                                                     ' "20240101XYZ" at width 8 gives "20240101".
-                                                                                    SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                                    SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                                     TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
@@ -806,7 +810,7 @@ Partial Public Class FrmParser
                                                                                 ElementTextInDocFromXSL = ElementNodeInDocFromXSL.InnerText
 
                                                                                 ' The GROUP node's value is cut to the column width.
-                                                                                SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                                SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                                 TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                                 Do While TmpFixLengthText < FixLengthText
@@ -884,7 +888,7 @@ Partial Public Class FrmParser
 
                                                                                 ' The row value is cut to the first FixLengthText
                                                                                 ' characters.
-                                                                                SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                                SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                                 TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                                 Do While TmpFixLengthText < FixLengthText
@@ -933,7 +937,7 @@ Partial Public Class FrmParser
                                                                             ElementTextInDocFromXSL = ElementNodeInDocFromXSL.InnerText
 
                                                                             ' The value is cut to the column width.
-                                                                            SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                                            SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                             TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                             Do While TmpFixLengthText < FixLengthText
@@ -972,6 +976,8 @@ Partial Public Class FrmParser
                                         ' the layers are read against the whole transformed
                                         ' document.
                                         If get_LAYER(STRUCTURENode) Then
+
+                                            For L_1_1 = 0 To LAYERNode.Count - 1 '---- ENDLOOP L1_1
 
                                             If get_LOOPADDRESS(LAYERNode.Item(L_1_1)) Then
 
@@ -1032,7 +1038,7 @@ Partial Public Class FrmParser
                                                                     SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
                                                                 End If
 
-                                                                TmpFixLengthText = ElementTextInDocFromXSL.Length
+                                                                TmpFixLengthText = SelText1.Length
                                                                 Do While TmpFixLengthText < FixLengthText
                                                                     SelText1 = SelText1 + " "
                                                                     TmpFixLengthText = TmpFixLengthText + 1
@@ -1078,7 +1084,7 @@ Partial Public Class FrmParser
                                                             ElementTextInDocFromXSL = ElementNodeInDocFromXSL.InnerText
 
                                                             ' The document-level value is cut to the width.
-                                                            SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
+                                                            SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                             TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                             Do While TmpFixLengthText < FixLengthText
@@ -1099,6 +1105,8 @@ Partial Public Class FrmParser
                                                 AppendToMemo(Me.Memo1, SelText2)
 
                                             End If
+
+                                            Next L_1_1
 
                                         End If
 
@@ -1152,7 +1160,7 @@ Partial Public Class FrmParser
                                             MainLoopAddrInDocFromXSL = docFromXSL(DOC_NUMBERText).SelectNodes(LOOPADDRESSText)
 
                                             ' Per main node, the order is: all STRUCTURE layers,
-                                            ' then the GROUPS entries.
+                                            ' then the GROUPS entries, then the single GROUP entry.
                                             For L_1 = 0 To MainLoopAddrInDocFromXSL.Count - 1 '---- ENDLOOP L1
                                                 ' LAYERNode is refilled from STRUCTURE for each main
                                                 ' node, because the group handling below replaces it
@@ -1611,13 +1619,11 @@ Partial Public Class FrmParser
                                                 End If
 
 
-                                                If get_GROUPS(STRUCTURENode) Then
-
-                                                    For L_1G = 0 To GROUPSNode.Count - 1
+                                                If get_GROUP(STRUCTURENode) Then
 
                                                         ' The group's own loop path decides whether it
                                                         ' repeats under the main node.
-                                                        If get_LOOPADDRESS(GROUPSNode.Item(L_1G)) Then
+                                                        If get_LOOPADDRESS(GROUPNode) Then
 
                                                             LOOPADDRESSText = LOOPADDRESSNode.InnerText
 
@@ -1629,7 +1635,7 @@ Partial Public Class FrmParser
                                                             For L_2G = 0 To Sub1LoopAddrInDocFromXSL.Count - 1
 
                                                                 ' LAYERNode is switched to this group's layers.
-                                                                If get_LAYER(GROUPSNode.Item(L_1G)) Then
+                                                                If get_LAYER(GROUPNode) Then
 
                                                                     For L_3G = 0 To LAYERNode.Count - 1
 
@@ -1750,7 +1756,7 @@ Partial Public Class FrmParser
 
                                                             ' Group without a loop path reads its layers from
                                                             ' the document.
-                                                            If get_LAYER(GROUPSNode.Item(L_1G)) Then
+                                                            If get_LAYER(GROUPNode) Then
 
                                                                 For L_3G = 0 To LAYERNode.Count - 1
 
@@ -1863,8 +1869,6 @@ Partial Public Class FrmParser
                                                             End If
 
                                                         End If
-
-                                                    Next L_1G
 
                                                 End If
 
@@ -2027,7 +2031,7 @@ Partial Public Class FrmParser
                                     ' JmlElement is the number of SEGMENT elements minus two, so
                                     ' 12 segments give 10. It later replaces the literal text
                                     ' "JmlElement" in Memo1 before saving. It is assigned only in
-                                    ' this branch.
+                                    ' the EDIFACT branches.
                                     JmlElement = LoopEDIFACTsegment.Count - 2
 
                                     ' One pass per segment. Each pass appends that segment's text
@@ -2276,8 +2280,8 @@ Partial Public Class FrmParser
                             nmfilecustom = docnodetmp.InnerText
                         End If
 
-                        ' The rules match the branch that reads docFromXSL, but every fixed-width
-                        ' column here is cut with Substring, without a padding step beforehand.
+                        ' The rules match the branch that reads docFromXSL, but most fixed-width
+                        ' columns here are cut with Substring, without a padding step beforehand.
                         If get_DOCTYPE(global_element) Then
 
                             DOCTYPEText = DOCTYPENode.InnerText
@@ -2299,7 +2303,7 @@ Partial Public Class FrmParser
                                         MainLoopAddrInDocXML = docXML.SelectNodes(LOOPADDRESSText)
 
                                         ' Per main node: the STRUCTURE layers, then the GROUPS
-                                        ' list, and then the GROUPS list once more in the second
+                                        ' list, and then the single GROUP entry in the second
                                         ' block below.
                                         For L_1 = 0 To MainLoopAddrInDocXML.Count - 1 '---- ENDLOOP L1
                                             ' LAYERNode is refilled from STRUCTURE, because the
@@ -2347,7 +2351,11 @@ Partial Public Class FrmParser
 
                                                                         ' The value is cut to its first FixLengthText
                                                                         ' characters, so "ABCDEFG" at width 5 gives "ABCDE".
-                                                                        SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                        If FixLengthText <= ElementTextInDocXML.Length Then
+                                                                            SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                        Else
+                                                                            SelText1 = ElementTextInDocXML
+                                                                        End If
 
                                                                         TmpFixLengthText = ElementTextInDocXML.Length
                                                                         Do While TmpFixLengthText < FixLengthText
@@ -2394,7 +2402,7 @@ Partial Public Class FrmParser
                                                                     ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                     ' The main node's value is cut to width.
-                                                                    SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                    SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                     TmpFixLengthText = ElementTextInDocXML.Length
                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2479,7 +2487,7 @@ Partial Public Class FrmParser
                                                                                         ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                         ' Cut to width.
-                                                                                        SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                        SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                         TmpFixLengthText = ElementTextInDocXML.Length
                                                                                         Do While TmpFixLengthText < FixLengthText
@@ -2525,7 +2533,7 @@ Partial Public Class FrmParser
                                                                                     ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                     ' Cut to width.
-                                                                                    SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                    SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                     TmpFixLengthText = ElementTextInDocXML.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2589,7 +2597,7 @@ Partial Public Class FrmParser
                                                                                     ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                     ' Cut to width.
-                                                                                    SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                    SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                     TmpFixLengthText = ElementTextInDocXML.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2633,7 +2641,7 @@ Partial Public Class FrmParser
                                                                                 ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                 ' Cut to width.
-                                                                                SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                 TmpFixLengthText = ElementTextInDocXML.Length
                                                                                 Do While TmpFixLengthText < FixLengthText
@@ -2665,13 +2673,11 @@ Partial Public Class FrmParser
                                             End If
 
 
-                                            If get_GROUPS(STRUCTURENode) Then
-
-                                                For L_1G = 0 To GROUPSNode.Count - 1
+                                            If get_GROUP(STRUCTURENode) Then
 
                                                     ' The group path decides repetition under the main
                                                     ' node.
-                                                    If get_LOOPADDRESS(GROUPSNode.Item(L_1G)) Then
+                                                    If get_LOOPADDRESS(GROUPNode) Then
 
                                                         LOOPADDRESSText = LOOPADDRESSNode.InnerText
 
@@ -2682,7 +2688,7 @@ Partial Public Class FrmParser
                                                         For L_2G = 0 To Sub1LoopAddrInDocXML.Count - 1
 
                                                             ' LAYERNode is set to the group's layers.
-                                                            If get_LAYER(GROUPSNode.Item(L_1G)) Then
+                                                            If get_LAYER(GROUPNode) Then
 
                                                                 For L_3G = 0 To LAYERNode.Count - 1
 
@@ -2714,7 +2720,7 @@ Partial Public Class FrmParser
                                                                                         ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                         ' Cut to width.
-                                                                                        SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                        SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                         TmpFixLengthText = ElementTextInDocXML.Length
                                                                                         Do While TmpFixLengthText < FixLengthText
@@ -2755,7 +2761,7 @@ Partial Public Class FrmParser
                                                                                     ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                     ' Cut to width.
-                                                                                    SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                    SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                     TmpFixLengthText = ElementTextInDocXML.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2784,7 +2790,7 @@ Partial Public Class FrmParser
 
                                                     Else
 
-                                                        If get_LAYER(GROUPSNode.Item(L_1G)) Then
+                                                        If get_LAYER(GROUPNode) Then
 
                                                             For L_3G = 0 To LAYERNode.Count - 1
 
@@ -2816,7 +2822,7 @@ Partial Public Class FrmParser
                                                                                     ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                     ' Cut to width.
-                                                                                    SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                    SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                     TmpFixLengthText = ElementTextInDocXML.Length
                                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2858,7 +2864,7 @@ Partial Public Class FrmParser
                                                                                 ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                                 ' Cut to width.
-                                                                                SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                                SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                                 TmpFixLengthText = ElementTextInDocXML.Length
                                                                                 Do While TmpFixLengthText < FixLengthText
@@ -2884,8 +2890,6 @@ Partial Public Class FrmParser
                                                         End If
 
                                                     End If
-
-                                                Next L_1G
 
                                             End If
                                         Next L_1
@@ -2930,7 +2934,7 @@ Partial Public Class FrmParser
                                                                     ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                     ' Cut to width.
-                                                                    SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                    SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                     TmpFixLengthText = ElementTextInDocXML.Length
                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2974,7 +2978,7 @@ Partial Public Class FrmParser
                                                                 ElementTextInDocXML = ElementNodeInDocXML.InnerText
 
                                                                 ' Cut to width.
-                                                                SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
+                                                                SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                 TmpFixLengthText = ElementTextInDocXML.Length
                                                                 Do While TmpFixLengthText < FixLengthText
@@ -3035,7 +3039,7 @@ Partial Public Class FrmParser
                                             MainLoopAddrInDocXML = docXML.SelectNodes(LOOPADDRESSText)
 
                                             ' Per main node: the STRUCTURE layers, then the GROUPS
-                                            ' list in each of the two blocks below.
+                                            ' list and the single GROUP entry in the two blocks below.
                                             For L_1 = 0 To MainLoopAddrInDocXML.Count - 1 '---- ENDLOOP L1
                                                 ' LAYERNode is refilled from STRUCTURE for each main
                                                 ' node.
@@ -3404,13 +3408,11 @@ Partial Public Class FrmParser
                                                 End If
 
 
-                                                If get_GROUPS(STRUCTURENode) Then
-
-                                                    For L_1G = 0 To GROUPSNode.Count - 1
+                                                If get_GROUP(STRUCTURENode) Then
 
                                                         ' The group path decides repetition under the main
                                                         ' node.
-                                                        If get_LOOPADDRESS(GROUPSNode.Item(L_1G)) Then
+                                                        If get_LOOPADDRESS(GROUPNode) Then
 
                                                             LOOPADDRESSText = LOOPADDRESSNode.InnerText
 
@@ -3420,7 +3422,7 @@ Partial Public Class FrmParser
                                                             For L_2G = 0 To Sub1LoopAddrInDocXML.Count - 1
 
                                                                 ' LAYERNode is switched to the group's layers.
-                                                                If get_LAYER(GROUPSNode.Item(L_1G)) Then
+                                                                If get_LAYER(GROUPNode) Then
 
                                                                     For L_3G = 0 To LAYERNode.Count - 1
 
@@ -3531,7 +3533,7 @@ Partial Public Class FrmParser
 
                                                         Else
 
-                                                            If get_LAYER(GROUPSNode.Item(L_1G)) Then
+                                                            If get_LAYER(GROUPNode) Then
 
                                                                 For L_3G = 0 To LAYERNode.Count - 1
 
@@ -3640,8 +3642,6 @@ Partial Public Class FrmParser
                                                             End If
 
                                                         End If
-
-                                                    Next L_1G
 
                                                 End If
 
@@ -3771,7 +3771,7 @@ Partial Public Class FrmParser
                                     ' Reached only when the mapping has neither FIXWIDTH nor
                                     ' SEPARATOR and its DOCTYPE text is "EDIFACT". Unlike the
                                     ' EDIFACT branch for the transformed document, this one does
-                                    ' not trim components and does not recompute JmlElement.
+                                    ' not trim components.
                                     If DOCTYPEText = "EDIFACT" Then
 
                                         SelTextsegmen = ""
@@ -3785,12 +3785,14 @@ Partial Public Class FrmParser
                                         ' SEGMENT elements at any depth, in document order.
                                         LoopEDIFACTsegment = docXML.SelectNodes("//SEGMENT")
 
+                                        JmlElement = LoopEDIFACTsegment.Count - 2
+
                                         ' Each pass appends one segment to SelText2.
                                         For segmen_count = 0 To LoopEDIFACTsegment.Count - 1
 
                                             SelTextelement = ""
 
-                                            SelTextsegmen = ""
+                                            SelTextsegmen = "'"
 
                                             ' The segment's ELEMENT children, in order.
                                             LoopEDIFACTelement = LoopEDIFACTsegment.Item(segmen_count).SelectNodes("ELEMENT")
