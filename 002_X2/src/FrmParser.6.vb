@@ -84,7 +84,7 @@ Partial Public Class FrmParser
                                             rootDocFromXSL.AppendChild(Node0)
                                         Else 'Insert the new XML without creating new root element in XML DOC
                                             docFromXSL(CInt(NEW_DOC_NUMBERText)) = New XmlDocument
-                                            docFromXSL(CInt(NEW_DOC_NUMBERText)).AppendChild(tmpDocFromXSL.DocumentElement)
+                                            docFromXSL(CInt(NEW_DOC_NUMBERText)).AppendChild(docFromXSL(CInt(NEW_DOC_NUMBERText)).ImportNode(tmpDocFromXSL.DocumentElement, True))
                                         End If
                                     End If
                                 End If
@@ -123,7 +123,7 @@ Partial Public Class FrmParser
                         Else
                             ' With no wrapper name, the result's root element goes directly under
                             ' rootDocXML.
-                            rootDocXML.AppendChild(tmpDocFromXSL.DocumentElement)
+                            rootDocXML.AppendChild(rootDocXML.OwnerDocument.ImportNode(tmpDocFromXSL.DocumentElement, True))
                         End If
                     End If
 
