@@ -375,13 +375,12 @@ Partial Public Class FrmParser
 
             Dim i As Integer
             While DbReader.Read()
+               child = doc.CreateElement(TagRec)
+               root.AppendChild(child)
                For i = 0 To DbReader.FieldCount - 1
-                  child = doc.CreateElement(TagRec)
-                  root.AppendChild(child)
-
                   child1 = doc.CreateElement(DbReader.GetName(i))
                   child.AppendChild(child1)
-                  child1.AppendChild(doc.CreateTextNode(CType(DbReader(i), String)))
+                  child1.AppendChild(doc.CreateTextNode(Convert.ToString(DbReader(i))))
                Next
             End While
 
@@ -395,6 +394,7 @@ Partial Public Class FrmParser
                     Dim copy = rootDocXML.OwnerDocument.ImportNode(doc.DocumentElement, True)
                     rootDocXML.AppendChild(copy)
                 End If
+                root.RemoveAll()
 
          End If
 
@@ -477,7 +477,7 @@ Partial Public Class FrmParser
 
          tmpText2 = TextData
          While InStr(tmpText2, "XMLDOMELEMENT") > 0
-            tmpText1 = getXMLDOMTEXT(tmpText2, xmlSourceNode)
+            tmpText1 = Replace(getXMLDOMTEXT(tmpText2, xmlSourceNode), "'", "''")
             tmpDataQuery1 = tmpText2.Substring(0, InStr(tmpText2, "XMLDOMELEMENT") - 1)
             xpath = tmpText2.Substring(InStr(tmpText2, "!XMLDOMELEMENT") + 13, tmpText2.Length - (InStr(tmpText2, "!XMLDOMELEMENT") + 13))
             tmpText2 = tmpDataQuery1 & tmpText1 & xpath
