@@ -32,20 +32,20 @@ Partial Public Class FrmParser
                 'CHECK FOR SCIENTIFIC NOTATION
                 If InStr(DecimalValue, "E") > 0 Then
                     'SCIENTIFIC NOTATION DETECTED
-                    ScientificNotationCount = CInt(DecimalValue.Substring(InStr(DecimalValue, "E") + 1, DecimalValue.Length))
-                    ScientificDigitCount = (DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, "E"))).Length
+                    ScientificNotationCount = CInt(DecimalValue.Substring(InStr(DecimalValue, "E")))
+                    ScientificDigitCount = (DecimalValue.Substring(InStr(DecimalValue, "."), InStr(DecimalValue, "E") - 1 - InStr(DecimalValue, "."))).Length
 
                     ' When the mantissa has fewer fractional digits than the exponent, the point
                     ' is dropped and one zero is appended per missing place until the count
                     ' reaches the exponent.
                     If ScientificDigitCount < ScientificNotationCount Then
-                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".")) & DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, "E"))
+                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".") - 1) & DecimalValue.Substring(InStr(DecimalValue, "."), InStr(DecimalValue, "E") - 1 - InStr(DecimalValue, "."))
                         Do While (ScientificDigitCount < ScientificNotationCount)
                             DecimalValue = DecimalValue & "0"
                             ScientificDigitCount = ScientificDigitCount + 1
                         Loop
                     ElseIf ScientificDigitCount > ScientificNotationCount Then
-                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".")) & DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, ".") + 1 + ScientificNotationCount)
+                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".") - 1) & DecimalValue.Substring(InStr(DecimalValue, "."), ScientificNotationCount)
                     End If
                     ' Only a completed expansion is saved as the fallback for later stages.
                     strCopy = DecimalValue
@@ -56,10 +56,10 @@ Partial Public Class FrmParser
 
             Try
                 'CHECK IF REQUIRED NEED TO ROUND OFF DECIMAL DIGIT
-                If InStr(".", DecimalValue) > 0 Then
-                    If DecimalValue.Substring(InStr(DecimalValue, ".") + 1, DecimalValue.Length).Length > DecimalDigit Then
+                If InStr(DecimalValue, ".") > 0 Then
+                    If DecimalValue.Substring(InStr(DecimalValue, ".")).Length > DecimalDigit Then
                         'DECIMAL ROUND OFF NEED TO BE PERFORM 
-                        TestRound = DecimalValue.Substring(InStr(DecimalValue, ".") + DecimalDigit, InStr(DecimalValue, ".") + DecimalDigit + 1)
+                        TestRound = DecimalValue.Substring(InStr(DecimalValue, ".") + DecimalDigit, 1)
                         ' When the digit after the kept places is 5 or more, an increment of one
                         ' unit in the last kept place is built. For DecimalDigit 2 the loop runs
                         ' once, giving "0", and the result is "0.01"; for DecimalDigit 1 or less
@@ -96,19 +96,19 @@ Partial Public Class FrmParser
                 ' the shifted digits.
                 If InStr(DecimalValue, "E") > 0 Then
                     'SCIENTIFIC NOTATION DETECTED
-                    ScientificNotationCount = CInt(DecimalValue.Substring(InStr(DecimalValue, "E") + 1, DecimalValue.Length))
-                    ScientificDigitCount = (DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, "E"))).Length
+                    ScientificNotationCount = CInt(DecimalValue.Substring(InStr(DecimalValue, "E")))
+                    ScientificDigitCount = (DecimalValue.Substring(InStr(DecimalValue, "."), InStr(DecimalValue, "E") - 1 - InStr(DecimalValue, "."))).Length
 
                     If ScientificDigitCount < ScientificNotationCount Then
-                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".")) & DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, "E"))
+                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".") - 1) & DecimalValue.Substring(InStr(DecimalValue, "."), InStr(DecimalValue, "E") - 1 - InStr(DecimalValue, "."))
                         Do While (ScientificDigitCount < ScientificNotationCount)
                             DecimalValue = DecimalValue & "0"
                             ScientificDigitCount = ScientificDigitCount + 1
                         Loop
                     ElseIf ScientificDigitCount > ScientificNotationCount Then
-                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".")) & DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, ".") + 1 + ScientificNotationCount) & "." & DecimalValue.Substring(InStr(DecimalValue, ".") + 1 + ScientificNotationCount, InStr(DecimalValue, "E"))
+                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".") - 1) & DecimalValue.Substring(InStr(DecimalValue, "."), ScientificNotationCount) & "." & DecimalValue.Substring(InStr(DecimalValue, ".") + ScientificNotationCount, InStr(DecimalValue, "E") - 1 - InStr(DecimalValue, ".") - ScientificNotationCount)
                     ElseIf ScientificDigitCount = ScientificNotationCount Then
-                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".")) & DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, ".") + 1 + ScientificNotationCount)
+                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".") - 1) & DecimalValue.Substring(InStr(DecimalValue, "."), ScientificNotationCount)
                     End If
                     strCopy = DecimalValue
                 End If
@@ -122,8 +122,8 @@ Partial Public Class FrmParser
                     ' The cut runs after rounding, so the digits dropped here were already
                     ' reflected in the increment; the result keeps its integer part and a point
                     ' ahead of the kept digits.
-                    If DecimalValue.Substring(InStr(DecimalValue, ".") + 1, DecimalValue.Length).Length > DecimalDigit Then
-                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".")) & "." & DecimalValue.Substring(InStr(DecimalValue, ".") + 1, InStr(DecimalValue, ".") + 1 + DecimalDigit)
+                    If DecimalValue.Substring(InStr(DecimalValue, ".")).Length > DecimalDigit Then
+                        DecimalValue = DecimalValue.Substring(0, InStr(DecimalValue, ".") - 1) & "." & DecimalValue.Substring(InStr(DecimalValue, "."), DecimalDigit)
                         strCopy = DecimalValue
                     End If
                 End If
@@ -164,7 +164,7 @@ Partial Public Class FrmParser
             Else
                 aSt = Content
             End If
-            Do While aSt.Length > 3
+            Do While aSt.TrimStart("-"c).Length > 3
                 temp = aSt.Substring(aSt.Length - 3) & temp
                 temp = Separator & temp
                 aSt = aSt.Substring(0, aSt.Length - 3)
