@@ -9,7 +9,7 @@ Public Class clsFileHandler
 
     Private Declare Function CopyFile Lib "kernel32" Alias "CopyFileA" _
             (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, _
-             ByVal bFailIfExists As Long) As Long
+             ByVal bFailIfExists As Integer) As Integer
 
     Private mvarfileName As String
 
@@ -40,7 +40,10 @@ Public Class clsFileHandler
         Dim onlypath As String
         onlypath = Left(Filename, Len(oldfilename))
 
-        CopyFile(strTargetFolderWithoutSlash + "\" + strtargetfile, Me.Filename, 0)
+        If CopyFile(strTargetFolderWithoutSlash + "\" + strtargetfile, Me.Filename, 0) = 0 Then
+            DecryptFileN = False
+            Return False
+        End If
         FileSystem.Kill(strTargetFolderWithoutSlash + "\" + strtargetfile)
         DecryptFileN = mycrypt
         Return mycrypt
@@ -102,6 +105,7 @@ handler:
         Dim STextLine As String
         On Error GoTo handler
         intFileNo = FreeFile()
+        Me.HC.Clear()
         FileSystem.FileOpen(intFileNo, Filename, OpenMode.Input)
         Do Until EOF(intFileNo) = True
             STextLine = LineInput(intFileNo)
@@ -111,7 +115,7 @@ handler:
         readStringFromFile = HC.Item(dwdLineNumberToRead)
         Exit Function
 handler:
-        readStringFromFile = 0
+        readStringFromFile = ""
         MsgBox("File read error." + Chr(13) + "Please make sure proper access rights are available to read the file.", vbCritical + vbOKOnly, "File Error")
     End Function
 
