@@ -15,8 +15,8 @@ Public Class frmAddPartner
     Public strEdinumber As String
 
     ''' <summary>
-    ''' Set to 1 by any change of CBUseCertificate, including the change EditPartner makes when it
-    ''' loads a record with usecert 1. While it is 1, saving an edit skips the check for existing
+    ''' Set to 1 by any change of CBUseCertificate; EditPartner resets it to 0 after it loads a
+    ''' record. While it is 1, saving an edit skips the check for existing
     ''' transactions.
     ''' </summary>
     Dim ONLY_EDIT_USECERT As Byte = 0
@@ -135,6 +135,8 @@ Public Class frmAddPartner
         txtLocalname.Enabled = False
         txtEdinumber.Enabled = False
 
+        ONLY_EDIT_USECERT = 0
+
         objDataReader.Close()
         objCommand.Dispose()
         closeConn()
@@ -194,9 +196,6 @@ Public Class frmAddPartner
         Dim cer As String = Nothing
         Dim use As Byte = 0
 
-        '// CARI TAHU APA PARTNER SUDAH WUJUD DLM DB
-        openConn()
-
         '// TENGOK APA2 ADA ISI
         If cboNetwork.Text = "" Then
             MsgBox("You must specify your network name.", MsgBoxStyle.Information, "X2 V 2.0")
@@ -216,11 +215,14 @@ Public Class frmAddPartner
             Exit Sub
         End If
 
+        '// CARI TAHU APA PARTNER SUDAH WUJUD DLM DB
+        openConn()
+
         Select Case MsgBox("Are you sure want to save this partner detail ?", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "X2 V 2.0")
             Case MsgBoxResult.Yes
                 Dim istrue As Boolean = False
 
-                ' The lookup uses the trimmed EDI number, while the update and insert below use
+                ' The lookup and insert use the trimmed EDI number, while the update below uses
                 ' the text as typed.
                 objCommand = New System.Data.OleDb.OleDbCommand("SELECT * FROM XPartner WHERE edinumber = ?", conn)
                 objCommand.Parameters.AddWithValue("?", Trim(txtEdinumber.Text))
@@ -234,6 +236,7 @@ Public Class frmAddPartner
                         MsgBox("Certificate in configuration is not set", , )
                         objDataReader.Close()
                         objCommand.Dispose()
+                        closeConn()
                         Exit Sub
                     End If
                     ' Stored as "1"/"0" text in usecert, matching the string comparison
@@ -261,6 +264,11 @@ Public Class frmAddPartner
                         If ONLY_EDIT_USECERT = 0 Then
                             If objDataReader12.HasRows Then
                                 MsgBox("Please delete the transaction wiht this edinumber")
+                                objDataReader12.Close()
+                                objcom12.Dispose()
+                                objDataReader.Close()
+                                objCommand.Dispose()
+                                closeConn()
                                 Exit Sub
                             End If
                         End If
@@ -274,7 +282,7 @@ Public Class frmAddPartner
                     End If
                 Else
                     '// DAFTAR PARTNER BARU
-                    Execute("INSERT INTO XPartner (edinumber, localname, network, snrf, ediname, email, mobilephone,usecert,cername) VALUES ('" & SqlText(txtEdinumber.Text) & "','" & SqlText(txtLocalname.Text) & "','" & SqlText(cboNetwork.Text) & "','" & SqlText(txtSNRF.Text) & "','" & SqlText(txtEdiname.Text) & "','" & SqlText(txtEmail.Text) & "','" & SqlText(txtMobile.Text) & "','" & use & "','" & SqlText(cer) & "')")
+                    Execute("INSERT INTO XPartner (edinumber, localname, network, snrf, ediname, email, mobilephone,usecert,cername) VALUES ('" & SqlText(Trim(txtEdinumber.Text)) & "','" & SqlText(txtLocalname.Text) & "','" & SqlText(cboNetwork.Text) & "','" & SqlText(txtSNRF.Text) & "','" & SqlText(txtEdiname.Text) & "','" & SqlText(txtEmail.Text) & "','" & SqlText(txtMobile.Text) & "','" & use & "','" & SqlText(cer) & "')")
                     istrue = True
                 End If
 
