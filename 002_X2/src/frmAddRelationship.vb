@@ -27,6 +27,7 @@ Public Class frmAddRelationship
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
 
         openConn()
+        Try
 
         ' Both checks run only while the combo is enabled; in edit mode EditExisting disables both
         ' combos, so their text is trusted without a selection.
@@ -179,6 +180,11 @@ Public Class frmAddRelationship
                 Exit Sub
 
         End Select
+
+        Finally
+            If objDataReader IsNot Nothing AndAlso Not objDataReader.IsClosed Then objDataReader.Close()
+            closeConn()
+        End Try
 
     End Sub
 
@@ -364,6 +370,10 @@ Public Class frmAddRelationship
 
         End If
 
+        objDataReader.Close()
+        objCommand.Dispose()
+        closeConn()
+
         ' Disabling both combos is what switches cmdSave_Click into edit mode.
         cboDocument.Enabled = False
         cboDirection.Enabled = False
@@ -404,6 +414,10 @@ Public Class frmAddRelationship
             End If
 
         End If
+
+        objDataReader.Close()
+        objCommand.Dispose()
+        closeConn()
 
     End Sub
 
