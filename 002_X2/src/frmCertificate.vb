@@ -8,6 +8,8 @@
 ''' </summary>
 Public Class frmCertificate
 
+    Private certDeleted As Boolean = False
+
     Private Sub cmdAdd_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         frmaddcertificate.ShowDialog()
 
@@ -54,6 +56,7 @@ Public Class frmCertificate
             frmCertDetail.ViewCer(cername)
 
         End If
+        Call closeConn()
     End Sub
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
@@ -73,7 +76,7 @@ Public Class frmCertificate
                 Next
                 lvcert.Items.Clear()
                 shoCert()
-                If My.Computer.FileSystem.FileExists(cerFile) Then
+                If certDeleted AndAlso My.Computer.FileSystem.FileExists(appPath & "\cer\" & cerFile) Then
                     Kill(appPath & "\cer\" & cerFile)
                 End If
             End If
@@ -86,6 +89,7 @@ Public Class frmCertificate
     ''' the SQL literal.
     ''' </summary>
     Public Sub deletecert(ByVal cert As String)
+        certDeleted = False
         Call openConn()
         objCommand = New OleDb.OleDbCommand("select * from xpartner where cername=?", conn)
         objCommand.Parameters.AddWithValue("@cername", cert)
@@ -98,12 +102,12 @@ Public Class frmCertificate
                 MsgBox("This certificate is being used in X2" + GetMyEdinumber())
             Else
                 Call Execute("delete from XCer where NameCertificate='" & Replace(cert, "'", "''") & "'")
-
-                objDataReader.Close()
-                objCommand.Dispose()
-                Call closeConn()
+                certDeleted = True
             End If
         End If
+        objDataReader.Close()
+        objCommand.Dispose()
+        Call closeConn()
     End Sub
 
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
