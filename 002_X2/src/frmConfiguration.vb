@@ -69,6 +69,11 @@ Public Class frmConfiguration
             ' DBNull.ToString gives an empty string, so a null cernamexs shows as a blank
             ' certificate.
             cbcer.Text = IIf(IsDBNull(objDataReader.Item("cernamexs").ToString), "", objDataReader.Item("cernamexs").ToString)
+            If objDataReader.Item("connection_type").ToString = "0" Then
+                optConnect0.Checked = True
+            ElseIf objDataReader.Item("connection_type").ToString = "1" Then
+                optConnet1.Checked = True
+            End If
 
         End If
 
@@ -196,7 +201,7 @@ Public Class frmConfiguration
                     Exit Sub
                 End If
             End If
-            If Trim(txtServer.Text) = "" And String.IsNullOrEmpty(txtServer.Name) Then
+            If Trim(txtServer.Text) = "" Then
                 MsgBox("You must specify server name.", MsgBoxStyle.Information, "X2 V 2.0")
                 txtServer.Focus()
                 Exit Sub
@@ -288,8 +293,11 @@ Public Class frmConfiguration
 
                     objCommand = New OleDb.OleDbCommand(sqlQuery, conn)
                     objDataReader = objCommand.ExecuteReader
+                    Dim blnExists As Boolean = objDataReader.HasRows
+                    objDataReader.Close()
+                    objCommand.Dispose()
 
-                    If objDataReader.HasRows Then
+                    If blnExists Then
                         ' The UPDATE has no WHERE clause, so it rewrites every XSetting row.
                         ' Checkbox values are multiplied by -1 because VB converts True to -1, so
                         ' True becomes 1 and False becomes 0.
@@ -310,26 +318,19 @@ Public Class frmConfiguration
                                                 "',cernameXS='" & SqlText(cbcer.Text) & "'"
                         Execute(sqlQuery)
                     Else
-                        ' An insert stores the three flags as all 0 when SSL is off and all 1 when
-                        ' it is on. It leaves the SSL port, proxy and login columns empty whatever
-                        ' the form holds.
-                        If (chkSSL.CheckState = CheckState.Unchecked) Then
-                            Execute("INSERT INTO XSetting (connection_type, server_name, port_number, edinumber, edipassword, daysdelete,enabledssl,portssl,useproxy,proxy,port,authentication,username,password,cernameXS) VALUES ('" & tmpstr & _
-                                                                        "','" & SqlText(Trim(txtServer.Text)) & _
-                                                                        "','" & SqlText(Trim(txtPort.Text)) & _
-                                                                        "','" & SqlText(txtEdinumber.Text) & _
-                                                                        "','" & SqlText(txtPassword.Text) & _
-                                                                        "','" & SqlText(txtDaysDelete.Text) & _
-                                                                        "',0,'',0,'','',0,'','','" & SqlText(cbcer.Text) & "')")
-                        Else
-                            Execute("INSERT INTO XSetting (connection_type, server_name, port_number, edinumber, edipassword, daysdelete,enabledssl,portssl,useproxy,proxy,port,authentication,username,password,cernameXS) VALUES ('" & tmpstr & _
-                                                                        "','" & SqlText(Trim(txtServer.Text)) & _
-                                                                        "','" & SqlText(Trim(txtPort.Text)) & _
-                                                                        "','" & SqlText(txtEdinumber.Text) & _
-                                                                        "','" & SqlText(txtPassword.Text) & _
-                                                                        "','" & SqlText(txtDaysDelete.Text) & _
-                                                                        "',1,'',1,'','',1,'','','" & SqlText(cbcer.Text) & "')")
-                        End If
+                        ' An insert stores the three flags, the SSL port, proxy and login columns
+                        ' as the form holds them.
+                        Execute("INSERT INTO XSetting (connection_type, server_name, port_number, edinumber, edipassword, daysdelete,enabledssl,portssl,useproxy,proxy,port,authentication,username,password,cernameXS) VALUES ('" & tmpstr & _
+                                                                    "','" & SqlText(Trim(txtServer.Text)) & _
+                                                                    "','" & SqlText(Trim(txtPort.Text)) & _
+                                                                    "','" & SqlText(txtEdinumber.Text) & _
+                                                                    "','" & SqlText(txtPassword.Text) & _
+                                                                    "','" & SqlText(txtDaysDelete.Text) & _
+                                                                    "'," & chkSSL.Checked * -1 & ",'" & SqlText(Trim(txtPortSSL.Text)) & _
+                                                                    "'," & chkProxy.Checked * -1 & ",'" & SqlText(Trim(txtProxyAddr.Text)) & _
+                                                                    "','" & SqlText(Trim(txtProxyPort.Text)) & _
+                                                                    "'," & chkAuthor.Checked * -1 & ",'" & SqlText(Trim(txtUsername.Text)) & _
+                                                                    "','" & SqlText(Trim(txtPwd.Text)) & "','" & SqlText(cbcer.Text) & "')")
                     End If
                     '--- configuration certificate
                     openConn()
@@ -367,6 +368,7 @@ Public Class frmConfiguration
 
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "X2 V 2.0")
         End Try
     End Sub
 
@@ -471,7 +473,11 @@ Public Class frmConfiguration
     Private Sub tbTimeout_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbTimeout.LostFocus
 
         Dim stimeout As Long
-        If Trim(tbTimeout.Text) = "" Then stimeout = 0 Else stimeout = CLng(Trim(tbTimeout.Text))
+        Try
+            If Trim(tbTimeout.Text) = "" Then stimeout = 0 Else stimeout = CLng(Trim(tbTimeout.Text))
+        Catch ex As Exception
+            stimeout = 0
+        End Try
 
         If stimeout > 999999999 Then tbTimeout.Text = "999999999"
         If stimeout < 50000 Then tbTimeout.Text = "50000"
