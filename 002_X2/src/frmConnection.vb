@@ -12,8 +12,8 @@ Public Class frmConnection
     Public myConnect As Long
     Public myExtreme As Boolean
     ''' <summary>
-    ''' Set to 0 when Connection returns True and 1 when it returns False; it keeps its old value
-    ''' when the chosen network is not Leased Line.
+    ''' Set to 0 when Connection returns True and 1 when it returns False; Connect sets it to 1
+    ''' first, so it stays 1 when the chosen network is not Leased Line.
     ''' </summary>
     Private blConnected As Integer
     Const SW_SHOWNORMAL = 1
@@ -37,6 +37,7 @@ Public Class frmConnection
     Public Function Connect(ByVal strNetwork As String, ByVal strStatusFile As String) As Long
         myExtreme = True
         myConnect = 0
+        blConnected = 1
         myNet = strNetwork
         myStaFile = strStatusFile
         Me.Show()
@@ -88,9 +89,12 @@ Public Class frmConnection
             strSQL = "update XTransaction set status='COMPLETED',datetime4 = '" & Format(Now, "yyyyMMdd:HHmmss") & "' WHERE status = 'Delivered' "
 
             openConn()
-            objCommand = New OleDb.OleDbCommand(strSQL, conn)
-            objCommand.ExecuteNonQuery()
-            closeConn()
+            Try
+                objCommand = New OleDb.OleDbCommand(strSQL, conn)
+                objCommand.ExecuteNonQuery()
+            Finally
+                closeConn()
+            End Try
 
 
             cmdConnect.Enabled = False
@@ -218,6 +222,7 @@ Public Class frmConnection
                     'enough trying
                     If counter = strtryconnect Then
                         Connection = False
+                        Me.pct_connect.Visible = False
                         Exit Do
                     End If
 
@@ -247,9 +252,10 @@ Public Class frmConnection
 
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-            ' On an exception the function returns whatever value was set before it, or False if
-            ' none was set.
+            ' On an exception the link is closed and the function returns False.
             writerorr("Connection")
+            Connection = False
+            CloseConnect()
         End Try
     End Function
 
