@@ -52,7 +52,12 @@ errHand:
         objCommand.Parameters.AddWithValue("@trans_type", Trim(strTransType))
         openConn()
         objDataReader = objCommand.ExecuteReader
-        objDataReader.Read()
+        If Not objDataReader.Read() Then
+            objDataReader.Close()
+            objCommand.Dispose()
+            closeConn()
+            Exit Sub
+        End If
         ' Only the codes O, S and R set a title; any other code leaves the title unchanged.
         Select Case objDataReader("trans_type")
             Case "O"
@@ -134,10 +139,12 @@ errHand:
     Public strEdifact As String
     Public strSignature As String
     Private Sub frmInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Each time the form loads, the selector is reset to Original and the text box is filled
-        ' with strOri.
-        CbShowIn.Text = "Original"
-        rtbInfo.Text = strOri
+        ' When strOri has been set, the selector is reset to Original on load and the text box is
+        ' filled with strOri.
+        If strOri IsNot Nothing Then
+            CbShowIn.Text = "Original"
+            rtbInfo.Text = strOri
+        End If
     End Sub
 
     Private Sub CbShowIn_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbShowIn.SelectedIndexChanged
