@@ -24,7 +24,7 @@ Public Class frmLog
                     If objDataReader.HasRows = False Then
                         Execute("delete from Xlog where log_date = '" & objDataReader("log_date") & "' and log_time='" & objDataReader("log_time") & "'")
                     End If
-                    cnt -= 1
+                    Continue Do
                 End If
                 Dim itmData As ListViewItem
                 itmData = lvLog.Items.Add(FormatDate(objDataReader("log_date").ToString))
