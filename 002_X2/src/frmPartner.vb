@@ -23,8 +23,8 @@ Public Class frmPartner
         objCommand = New OleDb.OleDbCommand(StrSQL, conn)
         objDataReader = objCommand.ExecuteReader
         If objDataReader.HasRows Then
-            ' The list is cleared only when rows come back, so with an empty table the old rows
-            ' stay and only the selected one is removed below.
+            ' The list is cleared before the rows are read back, and with an empty table both
+            ' lists are emptied below.
             lvPartner.Items.Clear()
             Do While objDataReader.Read
                 With lvPartner
@@ -36,17 +36,19 @@ Public Class frmPartner
             Loop
         Else
             If lvPartner.SelectedItems.Count > 0 Then lvPartner.SelectedItems(0).Remove()
+            lvPartner.Items.Clear()
+            lvRelationship.Items.Clear()
         End If
+
+        objDataReader.Close()
+        objCommand.Dispose()
+        Call closeConn()
         ' Selecting the first row and loading its exchanges keeps the lower list tied to a shown
         ' partner after each reload, for example after a delete.
         If lvPartner.Items.Count > 0 Then
             lvPartner.Items(0).Selected = True
             Call ShowRelationship(lvPartner.SelectedItems(0).SubItems.Item(1).Text)
         End If
-
-        objDataReader.Close()
-        objCommand.Dispose()
-        Call closeConn()
     End Sub
 
     ''' <summary>
@@ -117,11 +119,10 @@ Public Class frmPartner
     End Sub
 
     Private Sub cmdEditP_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEditP.Click
-        ' Any error, such as reading SelectedItems(0) when no row is selected, is passed over, and
-        ' the next statement still runs.
+        ' Any error is passed over, and the next statement still runs.
         On Error Resume Next
         blEdit = True
-        If lvPartner.Items.Count > 0 Then
+        If lvPartner.SelectedItems.Count > 0 Then
             With My.Forms.frmAddPartner
                 .cboNetwork.Enabled = False
                 Call .EditPartner(lvPartner.SelectedItems(0).SubItems.Item(1).Text)
@@ -185,12 +186,12 @@ Public Class frmPartner
     End Sub
 
     ''' <summary>
-    ''' With rows present, reads SelectedItems(0), which assumes the click selected a row. The Else
+    ''' With rows present, reads SelectedItems(0) only when the click left a row selected. The Else
     ''' branch clears a list that is already empty.
     ''' </summary>
     Private Sub lvPartner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvPartner.Click
         If lvPartner.Items.Count > 0 Then
-            Call ShowRelationship(lvPartner.SelectedItems(0).SubItems.Item(1).Text)
+            If lvPartner.SelectedItems.Count > 0 Then Call ShowRelationship(lvPartner.SelectedItems(0).SubItems.Item(1).Text)
         Else
             lvPartner.Items.Clear()
         End If
