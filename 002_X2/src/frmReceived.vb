@@ -81,6 +81,7 @@ Public Class frmReceived
             FileClose(arrFileSource)
             Strmessage = strFile
             strDecrypt = CheckDecryptValidateForReceive(strFile, lvReceived.SelectedItems.Item(0).SubItems(0).Text)
+            If InStr(strDecrypt, "</PAYLOAD>") < 20 OrElse InStr(strDecrypt, "<SIGNATURE>") = 0 OrElse Len(strDecrypt) - InStr(strDecrypt, "<SIGNATURE>") < 33 Then MsgBox("Document can't be read, please check certificate or reconstruct document", MsgBoxStyle.Critical, "X2 V 2.0") : Exit Sub
             frmInfo.strOri = Strmessage
             frmInfo.strEdifact = strDecrypt.Substring(19, (InStr(strDecrypt, "</PAYLOAD>") - 20))
             frmInfo.strSignature = strDecrypt.Substring(InStr(strDecrypt, "<SIGNATURE>") + 10, (Len(strDecrypt) - InStr(strDecrypt, "<SIGNATURE>") - 33))
