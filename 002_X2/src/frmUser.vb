@@ -31,6 +31,7 @@ Public Class frmUser
         Do While objDataReader.Read()
             lvUser.Items.Add(objDataReader.Item("cusername"))
         Loop
+        objDataReader.Close()
     End Sub
     Private Sub frmUser_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ShowUserList()
@@ -98,6 +99,7 @@ Public Class frmUser
         Else
             ClearForm()
         End If
+        objDataReader.Close()
     End Sub
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         If Trim(txtUsername.Text) = "" Then
@@ -134,8 +136,14 @@ Public Class frmUser
     End Sub
 
     Private Sub lvUser_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lvUser.MouseClick
-        On Error Resume Next
-        Call ViewUserDetail(lvUser.SelectedItems.Item(0).Text)
+        If lvUser.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            Call ViewUserDetail(lvUser.SelectedItems.Item(0).Text)
+        Catch ex As Exception
+            If objDataReader IsNot Nothing AndAlso Not objDataReader.IsClosed Then objDataReader.Close()
+            ClearForm()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "X2 V 2.0")
+        End Try
 
     End Sub
 
