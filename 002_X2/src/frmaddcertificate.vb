@@ -74,7 +74,7 @@ Public Class frmaddcertificate
             Dim ValidFrom As String = Format(cert.ValidFrom, "dd-MM-yyyy")
             Dim ValidTo As String = Format(cert.ValidTo, "dd-MM-yyyy")
 
-            If InStr(FILENAME, Application.StartupPath & "\Cer") = 0 Then
+            If InStr(1, FILENAME, Application.StartupPath & "\Cer", CompareMethod.Text) = 0 Then
 
                 FileCopy(FILENAME, Application.StartupPath & "\cer\" & Dir(FILENAME))
             Else
@@ -93,7 +93,7 @@ Public Class frmaddcertificate
                 Dim ValidFrom As String = Format(cert.ValidFrom, "dd-MM-yyyy")
                 Dim ValidTo As String = Format(cert.ValidTo, "dd-MM-yyyy")
 
-                If InStr(FILENAME, Application.StartupPath & "\Cer") = 0 Then
+                If InStr(1, FILENAME, Application.StartupPath & "\Cer", CompareMethod.Text) = 0 Then
 
                     FileCopy(FILENAME, Application.StartupPath & "\cer\" & Dir(FILENAME))
                 Else
@@ -105,6 +105,7 @@ Public Class frmaddcertificate
                 Me.Close()
             Catch er As Exception
                 writerorr(er.ToString)
+                MsgBox(er.Message, vbCritical)
             End Try
             writerorr(ex.ToString)
         End Try
