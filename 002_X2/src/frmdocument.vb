@@ -93,6 +93,7 @@ Public Class frmdocument
                 ' stay valid throughout.
                 For i = 0 To lvDocument.Items.Count - 1
                     If lvDocument.Items.Item(i).Selected Then
+                        status = False
                         status = DeleteDocument(lvDocument.Items.Item(i).SubItems(0).Text, _
                                             lvDocument.Items.Item(i).SubItems(1).Text, _
                                             lvDocument.Items.Item(i).SubItems(3).Text)
