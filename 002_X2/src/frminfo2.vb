@@ -65,7 +65,12 @@ errHandler:
         objDataReader = objCommand.ExecuteReader()
         ' Only the first matching row is read; any further rows with the same aprf, snrf and
         ' trans_type are ignored.
-        objDataReader.Read()
+        If Not objDataReader.Read() Then
+            objDataReader.Close()
+            objCommand.Dispose()
+            closeConn()
+            Exit Sub
+        End If
 
         ' A code other than O, S or R leaves the window title as it was.
         Select Case objDataReader("trans_type")
