@@ -40,6 +40,7 @@ Public Class frmSent
 
         objCommand = New OleDb.OleDbCommand(StrSQL, conn)
 
+        Try
         objDataReader = objCommand.ExecuteReader()
 
         lvSent.Items.Clear()
@@ -74,13 +75,15 @@ Public Class frmSent
 
         End If
 
+        Finally
         ' The reader is closed before the command is disposed and the connection closed, since the
         ' connection cannot be released while a reader is open on it.
-        objDataReader.Close()
+        If objDataReader IsNot Nothing Then objDataReader.Close()
 
         objCommand.Dispose()
 
         closeConn()
+        End Try
 
     End Sub
 
