@@ -209,7 +209,7 @@ Partial Class mdiMain
         '
         Me.CommunicationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuImmediate, Me.mnuScheduller, Me.ToolStripSeparator5, Me.mnuNetConfiguration, Me.mnuEventMgt})
         Me.CommunicationToolStripMenuItem.Name = "CommunicationToolStripMenuItem"
-        Me.CommunicationToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.CommunicationToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.CommunicationToolStripMenuItem.Size = New System.Drawing.Size(91, 20)
         Me.CommunicationToolStripMenuItem.Text = "Communication"
         '
