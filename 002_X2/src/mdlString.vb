@@ -325,7 +325,7 @@ Module mdlString
 
     ''' <summary>
     ''' Returns 0 when the start year is later than the end year; otherwise each year of difference
-    ''' adds 365 days to the end's minutes. From "31-12-2023" "23:00" to "01-01-2024" "01:00" this
+    ''' adds 365 days (366 for a year divisible by 4) to the end's minutes. From "31-12-2023" "23:00" to "01-01-2024" "01:00" this
     ''' gives 525540 and 525600 + 60 = 525660, so 120. Within one year, an earlier end gives a
     ''' negative result.
     ''' </summary>
@@ -340,7 +340,10 @@ Module mdlString
             HitungSelisihMenit = 0
         Else
             mMenit1 = Tanggal2Menit(mTglAwal, mJamAwal)
-            mMenit2 = (Val(mTahun2) - Val(mTahun1)) * (365 * 24 * 60) + Tanggal2Menit(mTglAkhir, mJamAkhir)
+            mMenit2 = Tanggal2Menit(mTglAkhir, mJamAkhir)
+            For mCounter As Integer = CInt(Val(mTahun1)) To CInt(Val(mTahun2)) - 1
+                mMenit2 = mMenit2 + If(mCounter Mod 4 = 0, 366, 365) * 24 * 60
+            Next mCounter
             HitungSelisihMenit = mMenit2 - mMenit1
         End If
     End Function
@@ -349,12 +352,12 @@ Module mdlString
         Dim jml As Integer = InStr(1, strSQL, "(")
         While jml > 0 And jml < Len(strSQL)
             strSQL = Left(strSQL, jml - 1) & "(" & Mid(strSQL, jml + 1, Len(strSQL) - jml)
-            jml = InStr(1, strSQL, "(")
+            jml = InStr(jml + 1, strSQL, "(")
         End While
         jml = InStr(1, strSQL, ")")
         While jml > 0 And jml < Len(strSQL)
             strSQL = Left(strSQL, jml - 1) & ")" & Mid(strSQL, jml + 1, Len(strSQL) - jml)
-            jml = InStr(1, strSQL, ")")
+            jml = InStr(jml + 1, strSQL, ")")
         End While
         Return strSQL
     End Function
