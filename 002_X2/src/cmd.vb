@@ -4,7 +4,7 @@ Module cmd
     Public myParam(20) As String
     Public myLogger(10) As String
     Public intTotal As Integer
-    Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Long) As Long
+    Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
 
     Private Function SqlQuote(ByVal sValue As String) As String
         Return Replace(sValue, "'", "''")

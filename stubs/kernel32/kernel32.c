@@ -15,9 +15,9 @@ uint32_t GetVolumeInformation(const char *root, char *name, uint32_t name_size, 
     return 1;
 }
 
-int64_t GetShortPathNameA(const char *long_path, char *short_path, int64_t size)
+uint32_t GetShortPathNameA(const char *long_path, char *short_path, uint32_t size)
 {
-    int64_t len = (int64_t)strlen(long_path);
+    uint32_t len = (uint32_t)strlen(long_path);
     if (len >= size) return len + 1;
     memcpy(short_path, long_path, (size_t)len);
     return len;
