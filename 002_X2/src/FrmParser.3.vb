@@ -358,7 +358,7 @@ Partial Public Class FrmParser
                                                 While InStr(isiDelimitedName, DELIMITERText) > 0
                                                     j = j + 1
                                                     LayerChild = isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1)
-                                                    isiDelimitedName = isiDelimitedName.Substring(InStr(isiDelimitedName, DELIMITERText) + DELIMITERText.Length, isiDelimitedName.Length - (InStr(isiDelimitedName, DELIMITERText) + DELIMITERText.Length))
+                                                    isiDelimitedName = isiDelimitedName.Substring(InStr(isiDelimitedName, DELIMITERText) - 1 + DELIMITERText.Length, isiDelimitedName.Length - (InStr(isiDelimitedName, DELIMITERText) - 1 + DELIMITERText.Length))
                                                     child2 = doc.CreateElement("field" & j)
                                                     child1.AppendChild(child2)
                                                     child2.AppendChild(doc.CreateTextNode(LayerChild))
