@@ -44,6 +44,38 @@ Public Class DocumentTypeTests
     End Sub
 
     <Fact>
+    Public Sub NumbersAreRoundedCutExpandedAndGrouped()
+        Dim frm As New FrmParser
+        Assert.Equal("1,234.57", frm.StringToFloatFormat("1234.567", 2))
+        Assert.Equal("15,000,000,000,000,000", frm.StringToFloatFormat("1.5E+16", 2))
+        Assert.Equal("-123", frm.StringToFloatFormat("-123", 2))
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DelimitedLinesInNestedFolderBecomeRecordsForANewDocument()
+        Dim strFolder As String = DocFolder("D5EDI03")
+        Directory.CreateDirectory(Path.Combine(strFolder, "IN", "ORD"))
+        File.WriteAllText(Path.Combine(strFolder, "IN", "ORD", "ORD.TXT"), String.Join(Environment.NewLine, "ISA*00", "ST*850", "PID*F*KAIN", "PO1*1*EA", "PID*F*BENANG"))
+        File.WriteAllText(Path.Combine(strFolder, "ORD.XSL"), "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform""><xsl:template match=""/""><R>" &
+                          "<xsl:for-each select=""//ISA|//PID|//RECORD/RECORD/PO1""><L><T><xsl:value-of select=""name()""/></T><V><xsl:value-of select=""*[last()]""/></V></L></xsl:for-each></R></xsl:template></xsl:stylesheet>")
+        File.WriteAllText(Path.Combine(strFolder, "ORD.CFG"), "<RULE><PROCESS><PART><DOC_ROOT_ELEMENT><ELEMENT_NAME>ORD</ELEMENT_NAME></DOC_ROOT_ELEMENT></PART>" &
+                          "<PART><FLAT_FILE><DATA_IN><ELEMENT_NAME>ORDERS</ELEMENT_NAME><TAG_RECORD_DATA>RECORD</TAG_RECORD_DATA><PATH>.</PATH><FILE_NAME>IN\ORD\ORD.TXT</FILE_NAME>" &
+                          "<DOCTYPE><SEPARATOR><GROUP>ST</GROUP><DELIMITER>*</DELIMITER></SEPARATOR></DOCTYPE></DATA_IN></FLAT_FILE></PART>" &
+                          "<PART><XSL_FILE><PATH>.</PATH><FILE_NAME>ORD.XSL</FILE_NAME><DOC_IN_MEMORY><NEW_DOC><NEW_DOC_NUMBER>1</NEW_DOC_NUMBER><DOC_ROOT_ELEMENT><ELEMENT_NAME/></DOC_ROOT_ELEMENT></NEW_DOC></DOC_IN_MEMORY></XSL_FILE></PART>" &
+                          "<PART><FLAT_FILE><DATA_OUT><PATH>.</PATH><FILE_NAME>ORD.FLT</FILE_NAME><DOC_NUMBER>1</DOC_NUMBER><DOCTYPE><FIXWIDTH><STRUCTURE><LOOPADDRESS>/R</LOOPADDRESS>" &
+                          "<LAYER><LOOPADDRESS>L</LOOPADDRESS><CONTENT><COLUMN><VALUE>T</VALUE><WIDTH>3</WIDTH></COLUMN><COLUMN><VALUE>V</VALUE><WIDTH>6</WIDTH></COLUMN></CONTENT></LAYER>" &
+                          "<LAYER><CONTENT><COLUMN><VALUE>L/T</VALUE><WIDTH>5</WIDTH></COLUMN></CONTENT></LAYER>" &
+                          "</STRUCTURE></FIXWIDTH></DOCTYPE></DATA_OUT></FLAT_FILE></PART></PROCESS></RULE>")
+        X2.My.MyProject.Forms.FrmParser.XMLXSL("ORD.CFG")
+        X2.My.MyProject.Forms.FrmParser.Close()
+        ' A line before the first ST goes under the root, a PID before any PO1 under its ST record;
+        ' the last layer's value is shorter than its width.
+        Assert.Equal(String.Join(Environment.NewLine, "ISA00    ", "PIDKAIN  ", "PO1EA    ", "PIDBENANG", "ISA  "),
+                     File.ReadAllText(Path.Combine(strFolder, "ORD.FLT")))
+    End Sub
+
+    <Fact>
     Public Sub InstallCopiesRulesWritesDocumentAndAsksBeforeOverwrite()
         Dim strApp As String = NewAppFolder()
         Activate("D5EDI03")

@@ -260,5 +260,9 @@ Public Class HubTests
         Assert.Equal({"0", "SUCCESS"}, File.ReadAllLines(Path.Combine(strA, "CON.STA")))
         Assert.Equal("Delivered", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'S' AND snrf = 'SNRF1'"))
         Assert.EndsWith(" SNRF1 Bravo Delivered", File.ReadAllText(Path.Combine(strA, "CON.LOG")).TrimEnd())
+        ' Without the Leased Line connection type no session runs, and the status says so.
+        Sql("UPDATE XSetting SET connection_type = '0'")
+        Launch(strA, "Connect X2 CON.STA CON.LOG space """"")
+        Assert.Equal("1", File.ReadAllLines(Path.Combine(strA, "CON.STA"))(0))
     End Sub
 End Class
