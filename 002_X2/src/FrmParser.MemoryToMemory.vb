@@ -465,7 +465,7 @@ Partial Public Class FrmParser
 
                 ' The root is attached only after every record has been handled, so rootDocXML
                 ' never sees a partly built purchase-order tree.
-                rootDocXML.AppendChild(OrdersNode)
+                rootDocXML.AppendChild(rootDocXML.OwnerDocument.ImportNode(OrdersNode, True))
 
                 '========= Convert Memory XML (POXML-PO.XML) to Memory XML ============
                 '======================================================================
@@ -850,7 +850,7 @@ Partial Public Class FrmParser
 
                 ' Attached only after the last record, so a failure earlier in the receipt pass
                 ' leaves rootDocXML without a receipt tree.
-                rootDocXML.AppendChild(OrdersNode)
+                rootDocXML.AppendChild(rootDocXML.OwnerDocument.ImportNode(OrdersNode, True))
 
                 '====== Convert Memory XML (POXML-GRA.XML) to Memory SOLVIMEXXML =======
                 '======================================================================
