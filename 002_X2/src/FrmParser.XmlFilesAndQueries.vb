@@ -477,6 +477,7 @@ Partial Public Class FrmParser
 
          tmpText2 = TextData
          While InStr(tmpText2, "XMLDOMELEMENT") > 0
+            ' The result is run as SQL, so quotes in the node's text are doubled.
             tmpText1 = Replace(getXMLDOMTEXT(tmpText2, xmlSourceNode), "'", "''")
             tmpDataQuery1 = tmpText2.Substring(0, InStr(tmpText2, "XMLDOMELEMENT") - 1)
             xpath = tmpText2.Substring(InStr(tmpText2, "!XMLDOMELEMENT") + 13, tmpText2.Length - (InStr(tmpText2, "!XMLDOMELEMENT") + 13))
