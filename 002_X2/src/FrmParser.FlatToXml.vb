@@ -213,8 +213,6 @@ Partial Public Class FrmParser
                                     End While
                                     ' The reader is closed before the document is merged, so the
                                     ' file is no longer held open by this method.
-                                    sr.Close()
-                                    sr.Dispose()
                                     End Using
                                     PindahFile(FlatFileName, PATHText, PATHText & "HISTORY")
                                     ' ImportNode makes a deep copy owned by rootDocXML's document.
@@ -376,8 +374,6 @@ Partial Public Class FrmParser
                                     End While
                                     ' The reader must be closed before PindahFile is handed the
                                     ' file, because an open StreamReader keeps the file locked.
-                                    sr.Close()
-                                    sr.Dispose()
                                     End Using
 
                                     ' PindahFile receives the file name, the source folder and the
