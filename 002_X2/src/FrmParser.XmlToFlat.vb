@@ -319,11 +319,7 @@ Partial Public Class FrmParser
                                                                     ' Takes the first FixLengthText characters, so a
                                                                     ' longer value is cut to the column width: "ABCDEFG"
                                                                     ' at width 5 gives "ABCDE".
-                                                                    If FixLengthText <= ElementTextInDocFromXSL.Length Then
-                                                                        SelText1 = ElementTextInDocFromXSL.Substring(0, FixLengthText)
-                                                                    Else
-                                                                        SelText1 = ElementTextInDocFromXSL
-                                                                    End If
+                                                                    SelText1 = Strings.Left(ElementTextInDocFromXSL, FixLengthText)
 
                                                                     TmpFixLengthText = ElementTextInDocFromXSL.Length
                                                                     Do While TmpFixLengthText < FixLengthText
@@ -2351,11 +2347,7 @@ Partial Public Class FrmParser
 
                                                                         ' The value is cut to its first FixLengthText
                                                                         ' characters, so "ABCDEFG" at width 5 gives "ABCDE".
-                                                                        If FixLengthText <= ElementTextInDocXML.Length Then
-                                                                            SelText1 = ElementTextInDocXML.Substring(0, FixLengthText)
-                                                                        Else
-                                                                            SelText1 = ElementTextInDocXML
-                                                                        End If
+                                                                        SelText1 = Strings.Left(ElementTextInDocXML, FixLengthText)
 
                                                                         TmpFixLengthText = ElementTextInDocXML.Length
                                                                         Do While TmpFixLengthText < FixLengthText
