@@ -35,7 +35,6 @@ Public Class frmPartner
                 End With
             Loop
         Else
-            If lvPartner.SelectedItems.Count > 0 Then lvPartner.SelectedItems(0).Remove()
             lvPartner.Items.Clear()
             lvRelationship.Items.Clear()
         End If
