@@ -144,6 +144,8 @@ error_handler:
         Dim lMax As Long, SBox(255) As Integer
 
         If Len(Key) > 0 Then Me.Key = Key
+        ' With no key ever set the S-box is all zeros and the bytes would come out unchanged.
+        If Len(m_Key) = 0 Then Throw New ArgumentException("No key has been set.", "Key")
 
         System.Buffer.BlockCopy(m_sBox, 0, SBox, 0, System.Buffer.ByteLength(m_sBox))
         lMax = UBound(byteArray) + 1
