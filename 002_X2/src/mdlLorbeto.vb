@@ -998,7 +998,6 @@ Module mdlLorbeto
 
                             rdrCer.Close()
                             cmdCer.Dispose()
-                            closeConn()
 
                             If env_3des = "1" Then
 
@@ -2258,7 +2257,7 @@ Module mdlLorbeto
                         Print(intLogFile, strLogData)
                     End If
                 End If
-                objDataReader.NextResult()
+                If Not objDataReader.Read() Then Exit Do
             Loop
 
             FileClose(intLogFile)
@@ -2285,13 +2284,14 @@ Module mdlLorbeto
             End If
 
             openConn()
+            Dim strEdinumber As String = Localname2Edinumber(strLocalname)
             StrSQL = "SELECT * FROM XTransaction WHERE edinumber = ? AND aprf = ? AND snrf = ? AND trans_type = ?"
             objCommand = New OleDbCommand(StrSQL, conn)
-            AddParameters(objCommand, Localname2Edinumber(strLocalname), strAPRF, strSnrf, strTransType)
+            AddParameters(objCommand, strEdinumber, strAPRF, strSnrf, strTransType)
             objDataReader = objCommand.ExecuteReader()
             objDataReader.Read()
 
-            If Not objDataReader.HasRows Then
+            If objDataReader.HasRows Then
                 strLogData = ""
                 intLogFile = FreeFile()
                 FileOpen(intLogFile, strLOG, OpenMode.Output)

@@ -56,7 +56,7 @@ Public Class DocumentTypeTests
     Public Sub DelimitedLinesInNestedFolderBecomeRecordsForANewDocument()
         Dim strFolder As String = DocFolder("D5EDI03")
         Directory.CreateDirectory(Path.Combine(strFolder, "IN", "ORD"))
-        File.WriteAllText(Path.Combine(strFolder, "IN", "ORD", "ORD.TXT"), String.Join(Environment.NewLine, "ISA*00", "ST*850", "PID*F*KAIN", "PO1*1*EA", "PID*F*BENANG"))
+        File.WriteAllText(Path.Combine(strFolder, "IN", "ORD", "ORD.TXT"), String.Join(Environment.NewLine, "ISA*00", "ST*850", "PID*F*KAIN", "PO1*1*EA", "PID*F*BENANG", "", "SE"))
         File.WriteAllText(Path.Combine(strFolder, "ORD.XSL"), "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform""><xsl:template match=""/""><R>" &
                           "<xsl:for-each select=""//ISA|//PID|//RECORD/RECORD/PO1""><L><T><xsl:value-of select=""name()""/></T><V><xsl:value-of select=""*[last()]""/></V></L></xsl:for-each></R></xsl:template></xsl:stylesheet>")
         File.WriteAllText(Path.Combine(strFolder, "ORD.CFG"), "<RULE><PROCESS><PART><DOC_ROOT_ELEMENT><ELEMENT_NAME>ORD</ELEMENT_NAME></DOC_ROOT_ELEMENT></PART>" &
@@ -70,7 +70,8 @@ Public Class DocumentTypeTests
         X2.My.MyProject.Forms.FrmParser.XMLXSL("ORD.CFG")
         X2.My.MyProject.Forms.FrmParser.Close()
         ' A line before the first ST goes under the root, a PID before any PO1 under its ST record;
-        ' the last layer's value is shorter than its width.
+        ' the last layer's value is shorter than its width; an empty line and one without the
+        ' delimiter do not stop the conversion.
         Assert.Equal(String.Join(Environment.NewLine, "ISA00    ", "PIDKAIN  ", "PO1EA    ", "PIDBENANG", "ISA  "),
                      File.ReadAllText(Path.Combine(strFolder, "ORD.FLT")))
     End Sub
@@ -218,6 +219,9 @@ Public Class DocumentTypeTests
         Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI98', 'PARTNER2', '1', '0')")
         Dim strEdifact As String = File.ReadAllText(Path.Combine(TestBin, "Data", "RESPIB15.EDI"))
         StoreTransaction("PARTNER2", "RESPIB15", "RX", "Received", strEdifact)
+        ' The same document and SNRF from a second partner is translated by the same press.
+        Sql("INSERT INTO XPartner (edinumber, localname, snrf, usecert) VALUES ('D5EDI97', 'PARTNER3', '1', '0')")
+        StoreTransaction("PARTNER3", "RESPIB15", "RX", "Received", strEdifact)
         Dim frm As New frmReceived
         frm.Show()
         Items(frm, "lvReceived")(0).Selected = True
@@ -226,7 +230,7 @@ Public Class DocumentTypeTests
         Assert.True(ValidsignatureStrSHA256(strEdifact, X2.My.MyProject.Forms.frmInfo.strSignature))
 
         frm.cmdTranslate.PerformClick()
-        Assert.Equal("Translated", Items(frm, "lvReceived")(0).SubItems(6).Text)
+        Assert.Equal({"Translated", "Translated"}, Items(frm, "lvReceived").Cast(Of ListViewItem).Select(Function(i) i.SubItems(6).Text))
         Assert.StartsWith("HD5DOC0000120240106OK " & Environment.NewLine & "NBARANG+DOKUMEN: LENGKAP", File.ReadAllText(Path.Combine(strApp, "RESPIB15.FLT")))
         Items(frm, "lvReceived")(0).Selected = True
         frm.cmdReextract.PerformClick()
