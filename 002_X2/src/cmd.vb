@@ -325,7 +325,7 @@ errHand:
                     SqlQuote(Trim(strMobilePhone)) & "')")
             isInsert = True
         Else
-            If MsgBox("This partner already exist.", vbInformation, "X2 V 2.0") = vbYes Then
+            If MsgBox("This partner already exist.", vbInformation + vbYesNo, "X2 V 2.0") = vbYes Then
                 Execute("UPDATE XPartner SET " & _
                     "snrf = '" & SqlQuote(Trim(strSnrf)) & "'," & _
                     "ediname = '" & SqlQuote(Trim(strPartnerEdiName)) & "'," & _
@@ -952,7 +952,7 @@ errHand:
                         If Dir(Application.StartupPath & "\Binary\Binary-" & objDataReader("snrf").ToString, vbNormal) <> "" Then Kill(Application.StartupPath & "\Binary\Binary-" & objDataReader("snrf").ToString)
                         sPathfile = Application.StartupPath & "\Binary\Binary-" & objDataReader("snrf").ToString
 
-                        If errorheader = "" Then
+                        If errorheader <> "" Then
                             If errorheader = "" Then
                                 save2log(myUsername & ": Translation completed", ket & "Translated ")
                                 UpdateTransactionStatus(objDataReader("edinumber").ToString, objDataReader("aprf").ToString, objDataReader("snrf").ToString, "Translated", "R")
@@ -1192,7 +1192,7 @@ errHand:
                     End If
 
 
-                    UpdateTransactionStatus(objDataReader("edinumber").ToString, objDataReader("aprf").ToString, objDataReader("snrf").ToString, "Translated", "R")
+                    If Not decipher Then UpdateTransactionStatus(objDataReader("edinumber").ToString, objDataReader("aprf").ToString, objDataReader("snrf").ToString, "Translated", "R")
 
                 End While
 
@@ -1258,6 +1258,9 @@ errHand:
 
         Dim Partnerexist As Boolean
         Dim isEmail, isEncrypt, isSMS As Boolean
+        isEmail = CBool(strIsEmail)
+        isSMS = CBool(strIsSMS)
+        isEncrypt = CBool(strEncrypt)
 
 
         If Not InStr(Trim(UCase(strDocName)), "NON EDI DOCUMENT") = 0 Then
@@ -1267,7 +1270,7 @@ errHand:
                     MsgBox("Please specify key and salt for the encryption", vbExclamation)
                     Exit Sub
                 Else
-                    TmpB = "," & intAlgo & ",'" & Trim(strKey) & "','" & Trim(strSalt) & "'"
+                    TmpB = "," & intAlgo & ",'" & SqlQuote(Trim(strKey)) & "','" & SqlQuote(Trim(strSalt)) & "'"
                 End If
 
             Else
@@ -1302,9 +1305,9 @@ errHand:
         objDataReader.Read()
         If Not objDataReader.HasRows Then
             If isEncrypt = False Then TmpB = ",0,'',''"
-            StrSQL = "INSERT INTO XRelationship (edinumber, aprf,doc_name, direction, prepost, mail_notification, sms_notification, status) " & _
+            StrSQL = "INSERT INTO XRelationship (edinumber, aprf,doc_name, direction, prepost, mail_notification, sms_notification, status" & TmpA & ") " & _
             "VALUES ('" & SqlQuote(strEdinumber) & "','" & SqlQuote(strAPRF) & "','" & SqlQuote(strDocName) & "','" & SqlQuote(Left$(strDirection, 1)) & _
-            "','" & SqlQuote(Trim(strPrepost)) & "'," & IIf(isEmail, True, False) & "," & IIf(isSMS, True, False) & "," & "'Pending')"
+            "','" & SqlQuote(Trim(strPrepost)) & "'," & IIf(isEmail, True, False) & "," & IIf(isSMS, True, False) & "," & "'Pending'" & TmpB & ")"
 
             Execute(StrSQL)
             Partnerexist = True
@@ -1331,7 +1334,7 @@ errHand:
         save2log(myUsername & ": Add new partner", sMsg)
 
         intFileHandleLOG = FreeFile()
-        intFileHandleLOG = FreeFile()
+        FileOpen(intFileHandleLOG, strLOG, OpenMode.Output)
         retString = vbCrLf
 
         openConn()
@@ -1395,6 +1398,7 @@ errHand:
                 End If
             End If
         End While
+        FileClose(intFileHandleLOG)
 
     End Sub
 

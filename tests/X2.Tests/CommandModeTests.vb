@@ -39,6 +39,10 @@ Public Class CommandModeTests
                       "This relationship detail already exist."},
                      strOut.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.StartsWith("MsgBox: ")).Select(Function(l) l.Substring(8)).ToArray())
         Assert.Equal(1L, Scalar("SELECT count(*) FROM XRelationship WHERE edinumber = 'EDI002' AND aprf = 'BINARY' AND direction = 'S' AND status = 'Pending'"))
+        Assert.Equal(String.Join(vbCrLf, "Non EDI Document", "BINARY", "Partner2", "Pending"), File.ReadAllText(Path.Combine(strFolder, "EXTREME.LOG")))
+        ' Notices and the encryption of a binary relationship are stored.
+        Launch(strFolder, "AddDocumentRel Partner2 ""Non EDI Document"" R BINARY 1 K1 S1 True False True """" EXTREME.STA EXTREME.LOG EXTREME.CMD")
+        Assert.Equal("1|0|1|K1|S1", Scalar("SELECT mail_notification || '|' || sms_notification || '|' || algo || '|' || key1 || '|' || key2 FROM XRelationship WHERE direction = 'R'"))
     End Sub
 
     <Fact>
@@ -79,5 +83,22 @@ Public Class CommandModeTests
         Assert.StartsWith("HD5DOC0000120240106OK ", File.ReadAllText(Path.Combine(strApp, "RESPONSE.TXT")))
         Assert.Equal("Translated", Scalar("SELECT status FROM XTransaction WHERE aprf = 'RESPIB15'"))
         Assert.Equal({"1", "PARTNER1", "Received"}, File.ReadAllLines(Path.Combine(strApp, "EX.LOG")).Skip(2))
+
+        ' A document whose signature fails keeps that status.
+        Sql("UPDATE XTransaction SET snrf = '0'")
+        DocumentTypeTests.StoreTransaction("PARTNER1", "RESPIB15", "RX", "Received", File.ReadAllText(Path.Combine(TestBin, "Data", "RESPIB15.EDI")))
+        Dim strFile As String = Path.Combine(strApp, "Doc/20240106/RESPIB15/RX0000000001.DAT")
+        Dim strContent As String = File.ReadAllText(strFile)
+        File.WriteAllText(strFile, strContent.Substring(0, 40) & If(strContent(40) = "0"c, "1", "0") & strContent.Substring(41))
+        Launch(strApp, "Extract PARTNER1 RESPIB15 R EX.STA EX.LOG enter RESPONSE.TXT """"")
+        Assert.Equal("Signature Not valid", Scalar("SELECT status FROM XTransaction WHERE snrf = '1'"))
+
+        ' A non EDI document is copied into the flat file.
+        Sql("INSERT INTO XRelationship (edinumber, aprf, doc_name, direction) VALUES ('D5EDI99', 'BINARY', 'Non EDI Document', 'R')")
+        File.WriteAllText(strFile, "RAW")
+        Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status, filename) VALUES ('D5EDI99', 'BINARY', '2', 'R', 'Received', 'Doc\20240106\RESPIB15\RX0000000001.DAT')")
+        Launch(strApp, "Extract PARTNER1 BINARY R BIN.STA BIN.LOG enter BINARY.TXT """"")
+        Assert.StartsWith("RAW", File.ReadAllText(Path.Combine(strApp, "BINARY.TXT")))
+        Assert.Equal("Translated", Scalar("SELECT status FROM XTransaction WHERE snrf = '2'"))
     End Sub
 End Class
