@@ -140,12 +140,7 @@ Module mdlCommunication
                     Dim sFile As String
                     sFile = appPath & "\" & FileEdi
                     If File.Exists(sFile) Then
-                        intByte = FreeFile()
-                        FileOpen(intByte, sFile, OpenMode.Input)
-                        Do While Not EOF(intByte)
-                            strEdifact = strEdifact & LineInput(intByte)
-                        Loop
-                        FileClose(intByte)
+                        strEdifact = File.ReadAllText(sFile)
 
                     Else
                         MsgBox("File edifact Does Not Exist")
@@ -530,7 +525,7 @@ Module mdlCommunication
                     End If
                 End If
 
-                SaveTextToFile(sFile, strpath)
+                If Not SaveTextToFile(sFile, appPath & "\" & strpath) Then Exit Function
                 Execute("INSERT INTO XTransaction (edinumber, aprf, snrf, datetime2, datetime5, trans_type, filename, status) VALUES ('" & Replace(strPartner, "'", "''") & "','" & Replace(strAprf1, "'", "''") & "','" & Replace(strSnrf1, "'", "''") & "','" & Replace(strDateTime1, "'", "''") & "','" & Format(Today, "yyyyMMdd") & ":" & Format(Date.Now, "HHmmss") & "','R','" & Replace(strpath, "'", "''") & "','" & strStatus & "')")
                 strPrepost = GetPrePostCommand(strPartner, strAprf1, "R")
                 strPrepost = Trim(DoPrepostCommand(strPrepost, strpath, strAprf1, APRF2DocName(strAprf1), strSnrf1))

@@ -71,6 +71,8 @@ Public Class HubTests
 
         Dim strB As String = NewApp("H4EDI02")
         AddPartner("H4EDI01", "Alpha", "R")
+        ' The received file goes into the app folder whatever the working folder is.
+        ChDir(TestBin)
         Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
         Assert.Equal("Active/Bilateral", Scalar("SELECT status FROM XRelationship"))
         Assert.Equal("Received", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'R' AND edinumber = 'H4EDI01' AND snrf = 'SNRF1'"))
@@ -81,6 +83,20 @@ Public Class HubTests
         UseAppFolder(strA, "H4EDI01")
         Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
         Assert.Equal("Completed", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'S' AND snrf = 'SNRF1'"))
+    End Sub
+
+    <Fact>
+    Public Sub FileOfSeveralLinesIsSentWithItsLineBreaks()
+        StartHub("H4EDI01", "H4EDI02")
+        NewApp("H4EDI01")
+        AddPartner("H4EDI02", "Bravo", "S")
+        Queue("H4EDI02", "Bravo", "SNRF1")
+        File.WriteAllText(Path.Combine(appPath, "SNRF1.EDI"), "LINE1" & vbCrLf & "LINE2" & vbCrLf)
+        Assert.True(X2.My.MyProject.Forms.frmConnection.Connection())
+        Dim cx As New fenrevo.Services With {.Url = "http://" & strServer & "/X2Service/Services?WSDL"}
+        Dim strSession As String = Split(cx.login("H4EDI02", ""), "|")(0)
+        Dim strId As String = Split(cx.listMailBox(strSession, "", "H4EDI02", "N")(0), ",")(0)
+        Assert.Equal("LINE1" & vbCrLf & "LINE2" & vbCrLf, Text.Encoding.UTF8.GetString(cx.extractDocByte(strSession, CLng(strId))))
     End Sub
 
     <Fact>
