@@ -29,14 +29,14 @@ Public Class frmEvent
         StrSQL = "SELECT event_name FROM XEvent ORDER BY event_name"
         objCommand = New OleDb.OleDbCommand(StrSQL, conn)
         objDataReader = objCommand.ExecuteReader
-        ' The list is cleared only when rows come back; with no rows the editing fields are reset
-        ' instead.
+        ' The list is cleared and refilled; with no rows the editing fields are reset too.
         If objDataReader.HasRows = True Then
             lvEvents.Items.Clear()
             Do While objDataReader.Read
                 Dim item = lvEvents.Items.Add(objDataReader.Item("event_name").ToString)
             Loop
         Else
+            lvEvents.Items.Clear()
             txtName.Text = ""
             txtDescription.Text = ""
             optRun(0).Checked = False

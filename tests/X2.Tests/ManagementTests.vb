@@ -349,6 +349,11 @@ Public Class ManagementTests
         End Using
         Assert.Equal("M8 by day", Scalar("SELECT group_concat(event_name) FROM XEvent"))
         Assert.Equal({"M8 by day"}, frm.lvEvents.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        frm.lvEvents.Items(0).Selected = True
+        Using answer As New MsgBoxAnswer(DialogResult.Yes)
+            Raise(frm.lvEvents, "OnDoubleClick", EventArgs.Empty)
+        End Using
+        Assert.Equal(0, frm.lvEvents.Items.Count)
         frm.Close()
     End Sub
 
