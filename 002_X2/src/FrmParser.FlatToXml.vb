@@ -278,12 +278,11 @@ Partial Public Class FrmParser
                                         'Write data To parent
                                         If POSITIONFLAGText <> "" Then
                                             ' With POSITIONFLAG set, the first POSITIONFLAG
-                                            ' characters are the tag; the string converts
-                                            ' implicitly to an integer and must not exceed the
-                                            ' line length. In this path only group record elements
-                                            ' are created, because all child-element code sits in
-                                            ' the Else below.
-                                            If isiDelimitedName.Substring(0, POSITIONFLAGText) = GROUPText Then
+                                            ' characters are the tag (fewer on a shorter line); the
+                                            ' string converts implicitly to an integer. In this path
+                                            ' only group record elements are created, because all
+                                            ' child-element code sits in the Else below.
+                                            If Strings.Left(isiDelimitedName, POSITIONFLAGText) = GROUPText Then
                                                 child = doc.CreateElement(TAG_RECORD_DATAText)
                                                 root.AppendChild(child)
                                             End If
@@ -291,10 +290,8 @@ Partial Public Class FrmParser
                                             ' Without POSITIONFLAG the tag is the text before the
                                             ' first delimiter. Example: delimiter "*" and GROUP
                                             ' "ST" make line "ST*850" open a new record element. A
-                                            ' line without the delimiter makes InStr return 0 and
-                                            ' Substring throw, which ends the call through the
-                                            ' outer Catch.
-                                            If isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = GROUPText Then
+                                            ' line without the delimiter is its own tag.
+                                            If Split(isiDelimitedName, DELIMITERText)(0) = GROUPText Then
                                                 child = doc.CreateElement(TAG_RECORD_DATAText)
                                                 root.AppendChild(child)
 
@@ -310,7 +307,7 @@ Partial Public Class FrmParser
                                             ' Example: ST, PO1, PID, PO1, CTP give a record
                                             ' holding ST plus two sub-records, [PO1, PID] and
                                             ' [PO1, CTP].
-                                            If isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PO1" Then
+                                            If Split(isiDelimitedName, DELIMITERText)(0) = "PO1" Then
                                                 subchild = doc.CreateElement(TAG_RECORD_DATAText)
                                                 child.AppendChild(subchild)
                                             End If
@@ -325,7 +322,7 @@ Partial Public Class FrmParser
                                                     ' delimiter, makes CreateElement throw. The segment
                                                     ' is then named "unknownfield" and processing
                                                     ' continues.
-                                                    child1 = doc.CreateElement(isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1))
+                                                    child1 = doc.CreateElement(Split(isiDelimitedName, DELIMITERText)(0))
                                                 Catch ex As Exception
                                                     child1 = doc.CreateElement("unknownfield")
                                                 End Try
@@ -333,15 +330,15 @@ Partial Public Class FrmParser
                                                 ' These segment tags go under the sub-record of the
                                                 ' last PO1 line. Before any PO1, and for all other
                                                 ' tags, they go straight under the current record element.
-                                                If isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PO1" Then
+                                                If Split(isiDelimitedName, DELIMITERText)(0) = "PO1" Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "CTP" AndAlso subchild IsNot Nothing Then
+                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "CTP" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PID" AndAlso subchild IsNot Nothing Then
+                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "PID" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "PO4" AndAlso subchild IsNot Nothing Then
+                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "PO4" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
-                                                ElseIf isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1) = "SDQ" AndAlso subchild IsNot Nothing Then
+                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "SDQ" AndAlso subchild IsNot Nothing Then
                                                     subchild.AppendChild(child1)
                                                 Else
                                                     child.AppendChild(child1)
