@@ -94,7 +94,7 @@ Partial Public Class FrmParser
                 Else
                     ' If no ELEMENT_NAME is found here, ELEMENT_NAMEText keeps its value from the
                     ' earlier step.
-                    If get_ELEMENT_NAME(APPEND_TO_MAIN_DOCNode) Then
+                    If get_APPEND_TO_MAIN_DOC(DOC_IN_MEMORYNode) AndAlso get_ELEMENT_NAME(APPEND_TO_MAIN_DOCNode) Then
                         ELEMENT_NAMEText = ELEMENT_NAMENode.InnerText
                     End If
 
