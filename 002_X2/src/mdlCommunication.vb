@@ -108,7 +108,6 @@ Module mdlCommunication
         Dim strSentSize As String
         Dim strEdifact As String
         Dim lngFileSize As Long
-        Dim intByte As Byte
         Dim StrInf As String
         Try
             Dim sDirection As String = "S"
