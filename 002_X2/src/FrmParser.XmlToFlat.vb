@@ -2276,8 +2276,8 @@ Partial Public Class FrmParser
                             nmfilecustom = docnodetmp.InnerText
                         End If
 
-                        ' The rules match the branch that reads docFromXSL, but most fixed-width
-                        ' columns here are cut with Substring, without a padding step beforehand.
+                        ' The rules match the branch that reads docFromXSL, but every fixed-width
+                        ' column here is cut with Strings.Left, without a padding step beforehand.
                         If get_DOCTYPE(global_element) Then
 
                             DOCTYPEText = DOCTYPENode.InnerText
