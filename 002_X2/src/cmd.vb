@@ -60,7 +60,7 @@ Module cmd
         Dim sDir As String, sDocument As String = "", sLocalname As String = "", sFileType As String = "", sFilename As String
         Dim iPos As Integer
         Dim strStatusFile As String = "EXTREME.STA", strLOGFile = "EXTREME.LOG", strBATCHFile As String = "EXTREME.CMD", strDelimeter As String, strNetwork As String, _
-            strDirection As String = "", strAPRF As String = "", strPartnerName As String = "", strAlgo As Integer = 0, _
+            strDirection As String = "", strAPRF As String = "", strPartnerName As String = "", strAlgo As String = "0", _
             strPassphrase As String = "", strKey As String, strSalt As String, strSNRF As String = "", strEmailNotice As String, strSMSNotice As String, _
             strEncrypt As String, sCurLine As String, _
             strPartnerEDI As String, strPartnerEDIName As String, strEmail As String, strMobilePhone As String, _
@@ -189,8 +189,8 @@ Module cmd
                     End If
 
                     If blnFlagWriting = True And blnFlagClosing = True Then
-                        If Dir(appPath & "\" & strStatusFile) <> "" Then Kill(strStatusFile)
-                        If Dir(appPath & "\" & strLOGFile) <> "" Then Kill(strLOGFile)
+                        If Dir(appPath & "\" & strStatusFile) <> "" Then Kill(appPath & "\" & strStatusFile)
+                        If Dir(appPath & "\" & strLOGFile) <> "" Then Kill(appPath & "\" & strLOGFile)
 
                         If GetSetting("X2", GetMyEdinumber, "flg", "") = "0" Then
                             MsgBox("Enabler Not Active", MsgBoxStyle.Exclamation)

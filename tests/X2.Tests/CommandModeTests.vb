@@ -9,11 +9,16 @@ Public Class CommandModeTests
     Public Sub ScriptIsReadAndTheOnlineActivationGateStands()
         Dim strFolder As String = NewAppFolder()
         Activate("EDI001")
-        File.WriteAllLines(Path.Combine(strFolder, "ADDP.EXT"), {"DO {", "COMMAND=ADDPARTNER", "LOCALNAME=$2", "EDINUMBER=EDI002", "COLOUR=red", "}"})
-        Dim strOut As String = Launch(strFolder, "RUNEXT ADDP Partner2")
+        File.WriteAllLines(Path.Combine(strFolder, "ADDP.EXT"), {"DO {", "COMMAND=ADDPARTNER", "LOCALNAME=$2", "EDINUMBER=EDI002", "ALGORITHM=$3", "COLOUR=red", "}"})
+        Dim strOut As String = Launch(strFolder, "RUNEXT ADDP Partner2 1")
         Assert.Contains("MsgBox: Unknown command = COLOUR in .EXT file." & vbLf & "MsgBox: Enabler Not Active", strOut.Replace(vbCr, ""))
         Assert.Equal(0L, Scalar("SELECT count(*) FROM XPartner"))
         Assert.DoesNotContain("MsgBox", Launch(strFolder, "RUNEXT NOSUCH Partner2"))
+        ' Started from another folder, the old status file of the app folder is deleted.
+        File.WriteAllText(Path.Combine(strFolder, "EXTREME.STA"), "0")
+        strOut = Run("mono", Path.Combine(strFolder, "X2.Launcher.exe") & " RUNEXT " & Path.Combine(strFolder, "ADDP") & " Partner2 1", TestBin)
+        Assert.EndsWith("MsgBox: Enabler Not Active", strOut.Trim())
+        Assert.False(File.Exists(Path.Combine(strFolder, "EXTREME.STA")))
     End Sub
 
     <Fact>
