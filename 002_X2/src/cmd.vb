@@ -212,12 +212,19 @@ Module cmd
                             Case "ADDQUEUE"
                                 If InStr(1, sFilename, "*") > 0 Or InStr(1, sFilename, "?") > 0 Then
                                     If Dir(appPath & "\History", vbDirectory) = "" Then MkDir(appPath & "\History")
-                                    Dim sEDIFile As String = Dir(GetShortFileName(Mid(sFilename, 1, InStrRev(sFilename, "\"))) & sFilename, vbNormal), sEDIName As String, sEDITemp As String, intPosition As Integer, sDIRName As String, strWildChar As String
-
+                                    Dim sEDIFile As String = Dir(GetShortFileName(Mid(sFilename, 1, InStrRev(sFilename, "\"))) & Mid(sFilename, InStrRev(sFilename, "\") + 1), vbNormal), sEDIName As String, sEDITemp As String, intPosition As Integer, sDIRName As String, strWildChar As String, sCopyFile As String
+                                    ' AddQueued calls Dir itself, so the matching names are all read before the first is queued.
+                                    Dim sEDIFiles As New List(Of String)
                                     While sEDIFile <> ""
+                                        sEDIFiles.Add(sEDIFile)
+                                        sEDIFile = Dir()
+                                    End While
+
+                                    For Each sEDIFile In sEDIFiles
                                         sEDIName = ScanPartner(sLocalname, sEDIFile)
 
                                         If sDir <> "" Then
+                                            sCopyFile = sDir
                                             If InStr(1, sDir, "*") > 0 Or InStr(1, sDir, "?") > 0 Then
                                                 intPosition = InStrRev(sDir, "\")
                                                 sEDITemp = Mid(sDir, intPosition + 1, Len(sDir) - (intPosition - 1))
@@ -227,18 +234,16 @@ Module cmd
                                                 If InStr(1, sDir, "?") > 0 Then strWildChar = "?"
 
                                                 sEDITemp = Replace(sEDITemp, strWildChar, sEDIName)
-                                                sDir = sDIRName & sEDITemp
+                                                sCopyFile = sDIRName & sEDITemp
                                             End If
 
-                                            FileCopy(Mid(sFilename, 1, InStrRev(sFilename, "\")) & sEDIFile, sDir)
-                                            AddQueued(sFileType, sDir, sEDIName, strAPRF, sDocument, strStatusFile, strLOGFile, strDelimeter, strSNRF)
+                                            FileCopy(Mid(sFilename, 1, InStrRev(sFilename, "\")) & sEDIFile, sCopyFile)
+                                            AddQueued(sFileType, sCopyFile, sEDIName, strAPRF, sDocument, strStatusFile, strLOGFile, strDelimeter, strSNRF)
                                         Else
-                                            AddQueued(strFiletype:=sFileType, strFilename:=sEDIFile, strLocalname:=sEDIName, strAPRF:=strAPRF, strDocument:=sDocument, strStatus:=strStatusFile, strLOG:=strLOGFile, strDelimeter:=strDelimeter, strSnrf:=strSNRF)
+                                            AddQueued(strFiletype:=sFileType, strFilename:=Mid(sFilename, 1, InStrRev(sFilename, "\")) & sEDIFile, strLocalname:=sEDIName, strAPRF:=strAPRF, strDocument:=sDocument, strStatus:=strStatusFile, strLOG:=strLOGFile, strDelimeter:=strDelimeter, strSnrf:=strSNRF)
                                         End If
 
-                                        sEDIFile = Dir()
-
-                                    End While
+                                    Next
 
                                 Else
                                     AddQueued(strFiletype:=sFileType, strFilename:=sFilename, strLocalname:=sLocalname, strAPRF:=strAPRF, strDocument:=sDocument, strStatus:=strStatusFile, strLOG:=strLOGFile, strDelimeter:=strDelimeter, strSnrf:=strSNRF)
