@@ -794,7 +794,7 @@ errHand:
                             retString = retString & strDelimeter & Trim(objDataReader("snrf").ToString)
                             retString = retString & strDelimeter & Trim(Edinumber2Localname(objDataReader("edinumber").ToString))
                             retString = retString & strDelimeter & Trim(objDataReader("status").ToString)
-                            Print(intFileHandleLOG, retString)
+                            PrintLine(intFileHandleLOG, retString)
                         End If
                     Else
                         If strAPRF = objDataReader("aprf").ToString Or strAPRF = "" Then
@@ -1228,8 +1228,8 @@ errHand:
 
             fstatus = FreeFile()
             FileOpen(fstatus, strStatus, OpenMode.Output)
-            Print(fstatus, "1")
-            Print(fstatus, ex.ToString)
+            PrintLine(fstatus, "1")
+            PrintLine(fstatus, ex.ToString)
             FileClose(fstatus)
 
             writerorr("ERROR =>>" & ex.StackTrace & Environment.NewLine & " MESSAGE =>> " & ex.ToString())
@@ -1356,7 +1356,7 @@ errHand:
                     strDocOkMenu = strDocOkMenu & retString & objDataReader("aprf").ToString
                     strDocOkMenu = strDocOkMenu & retString & Trim(Edinumber2Localname(objDataReader("edinumber").ToString))
                     strDocOkMenu = strDocOkMenu & retString & Trim(objDataReader("status").ToString)
-                    Print(intFileHandleLOG, strDocOkMenu)
+                    Print(intFileHandleLOG, strDocOkMenu & vbCrLf)
                 End If
             Else
                 If strAPRF = objDataReader("aprf").ToString Then

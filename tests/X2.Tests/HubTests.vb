@@ -272,10 +272,12 @@ Public Class HubTests
         Dim strA As String = NewApp("H4EDI01")
         AddPartner("H4EDI02", "Bravo", "S")
         Queue("H4EDI02", "Bravo", "SNRF1")
+        Sql("INSERT INTO XTransaction (edinumber, aprf, snrf, trans_type, status, datetime5) VALUES ('H4EDI02', 'BINARY', 'R1', 'R', 'Received', '20261218:101500'), ('H4EDI02', 'BINARY', 'R2', 'R', 'Received', '20261218:101600')")
         Launch(strA, "Connect X2 CON.STA CON.LOG space """"")
         Assert.Equal({"0", "SUCCESS"}, File.ReadAllLines(Path.Combine(strA, "CON.STA")))
         Assert.Equal("Delivered", Scalar("SELECT status FROM XTransaction WHERE trans_type = 'S' AND snrf = 'SNRF1'"))
-        Assert.EndsWith(" SNRF1 Bravo Delivered", File.ReadAllText(Path.Combine(strA, "CON.LOG")).TrimEnd())
+        ' One line for the sent document and one for each received document.
+        Assert.Equal({"SNRF1 Bravo Delivered", "R1 Bravo Received", "R2 Bravo Received"}, File.ReadAllLines(Path.Combine(strA, "CON.LOG")).Select(Function(l) Split(l, " ", 5)(4)))
         ' Without the Leased Line connection type no session runs, and the status says so.
         Sql("UPDATE XSetting SET connection_type = '0'")
         Launch(strA, "Connect X2 CON.STA CON.LOG space """"")
