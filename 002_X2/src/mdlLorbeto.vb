@@ -199,7 +199,7 @@ Module mdlLorbeto
             If UCase(Right(filenamex, 3)) = "PFX" Or UCase(Right(filenamex, 3)) = "P12" Then
                 success = objCert.LoadPfxFile(appPath & "\cer\" & filenamex, passwordx)
             ElseIf UCase(Right(filenamex, 3)) = "DER" Then
-                success = objCert.LoadFromBase64(appPath & "\cer\" & filenamex)
+                success = objCert.LoadFromFile(appPath & "\cer\" & filenamex)
             ElseIf UCase(Right(filenamex, 3)) = "CER" Or UCase(Right(filenamex, 3)) = "CRT" Then
                 success = objCert.LoadFromFile(appPath & "\cer\" & filenamex)
             End If
@@ -2385,7 +2385,7 @@ Module mdlLorbeto
         End Try
     End Sub
 
-    Public Function getEncryption(ByVal strPartner As String, ByVal strAPRF As String, ByVal strDirection As String, ByRef Algorithma As String, ByVal Key1 As String, ByVal key2 As String) As Boolean
+    Public Function getEncryption(ByVal strPartner As String, ByVal strAPRF As String, ByVal strDirection As String, ByRef Algorithma As String, ByRef Key1 As String, ByRef key2 As String) As Boolean
         Try
             openConn()
             StrSQL = "SELECT * FROM XRelationship WHERE edinumber = ? AND aprf = ? AND direction = ?"
