@@ -279,9 +279,7 @@ Partial Public Class FrmParser
                                         If POSITIONFLAGText <> "" Then
                                             ' With POSITIONFLAG set, the first POSITIONFLAG
                                             ' characters are the tag (fewer on a shorter line); the
-                                            ' string converts implicitly to an integer. In this path
-                                            ' only group record elements are created, because all
-                                            ' child-element code sits in the Else below.
+                                            ' string converts implicitly to an integer.
                                             If Strings.Left(isiDelimitedName, POSITIONFLAGText) = GROUPText Then
                                                 child = doc.CreateElement(TAG_RECORD_DATAText)
                                                 root.AppendChild(child)
@@ -301,72 +299,72 @@ Partial Public Class FrmParser
                                                 child = doc.CreateElement(TAG_RECORD_DATAText)
                                                 root.AppendChild(child)
                                             End If
-                                            ' A PO1 line opens a nested record element inside the
-                                            ' current record. It and the following CTP, PID, PO4
-                                            ' and SDQ lines go under it until the next PO1.
-                                            ' Example: ST, PO1, PID, PO1, CTP give a record
-                                            ' holding ST plus two sub-records, [PO1, PID] and
-                                            ' [PO1, CTP].
-                                            If Split(isiDelimitedName, DELIMITERText)(0) = "PO1" Then
-                                                subchild = doc.CreateElement(TAG_RECORD_DATAText)
-                                                child.AppendChild(subchild)
-                                            End If
-
-                                            'Create Child Element
-                                            If POSITIONFLAGText <> "" Then
-                                                child1 = doc.CreateElement(isiDelimitedName.Substring(0, POSITIONFLAGText))
-                                            Else
-                                                Try
-                                                    ' A tag that is not a valid XML name, including an
-                                                    ' empty tag from a line that starts with the
-                                                    ' delimiter, makes CreateElement throw. The segment
-                                                    ' is then named "unknownfield" and processing
-                                                    ' continues.
-                                                    child1 = doc.CreateElement(Split(isiDelimitedName, DELIMITERText)(0))
-                                                Catch ex As Exception
-                                                    child1 = doc.CreateElement("unknownfield")
-                                                End Try
-
-                                                ' These segment tags go under the sub-record of the
-                                                ' last PO1 line. Before any PO1, and for all other
-                                                ' tags, they go straight under the current record element.
-                                                If Split(isiDelimitedName, DELIMITERText)(0) = "PO1" Then
-                                                    subchild.AppendChild(child1)
-                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "CTP" AndAlso subchild IsNot Nothing Then
-                                                    subchild.AppendChild(child1)
-                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "PID" AndAlso subchild IsNot Nothing Then
-                                                    subchild.AppendChild(child1)
-                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "PO4" AndAlso subchild IsNot Nothing Then
-                                                    subchild.AppendChild(child1)
-                                                ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "SDQ" AndAlso subchild IsNot Nothing Then
-                                                    subchild.AppendChild(child1)
-                                                Else
-                                                    child.AppendChild(child1)
-                                                End If
-
-                                                'Write Child Element
-                                                If POSITIONFLAGText <> "" Then
-                                                    isiDelimitedName = isiDelimitedName.Substring(CInt(POSITIONFLAGText) + 1, isiDelimitedName.Length)
-                                                End If
-
-                                                'get config witch delimiter
-                                                While InStr(isiDelimitedName, DELIMITERText) > 0
-                                                    j = j + 1
-                                                    LayerChild = isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1)
-                                                    isiDelimitedName = isiDelimitedName.Substring(InStr(isiDelimitedName, DELIMITERText) - 1 + DELIMITERText.Length, isiDelimitedName.Length - (InStr(isiDelimitedName, DELIMITERText) - 1 + DELIMITERText.Length))
-                                                    child2 = doc.CreateElement("field" & j)
-                                                    child1.AppendChild(child2)
-                                                    child2.AppendChild(doc.CreateTextNode(LayerChild))
-                                                End While
-                                                ' Whatever follows the last delimiter becomes the
-                                                ' final field, so a line with n delimiters yields
-                                                ' n+1 field elements.
-                                                j = j + 1
-                                                child2 = doc.CreateElement("field" & j)
-                                                child1.AppendChild(child2)
-                                                child2.AppendChild(doc.CreateTextNode(isiDelimitedName))
-                                            End If
                                         End If
+                                        ' A PO1 line opens a nested record element inside the
+                                        ' current record. It and the following CTP, PID, PO4
+                                        ' and SDQ lines go under it until the next PO1.
+                                        ' Example: ST, PO1, PID, PO1, CTP give a record
+                                        ' holding ST plus two sub-records, [PO1, PID] and
+                                        ' [PO1, CTP].
+                                        If Split(isiDelimitedName, DELIMITERText)(0) = "PO1" Then
+                                            subchild = doc.CreateElement(TAG_RECORD_DATAText)
+                                            child.AppendChild(subchild)
+                                        End If
+
+                                        'Create Child Element
+                                        Try
+                                            ' A tag that is not a valid XML name, including an
+                                            ' empty tag from an empty line or a line that starts
+                                            ' with the delimiter, makes CreateElement throw. The
+                                            ' segment is then named "unknownfield" and processing
+                                            ' continues.
+                                            If POSITIONFLAGText <> "" Then
+                                                child1 = doc.CreateElement(Strings.Left(isiDelimitedName, POSITIONFLAGText))
+                                            Else
+                                                child1 = doc.CreateElement(Split(isiDelimitedName, DELIMITERText)(0))
+                                            End If
+                                        Catch ex As Exception
+                                            child1 = doc.CreateElement("unknownfield")
+                                        End Try
+
+                                        ' These segment tags go under the sub-record of the
+                                        ' last PO1 line. Before any PO1, and for all other
+                                        ' tags, they go straight under the current record element.
+                                        If Split(isiDelimitedName, DELIMITERText)(0) = "PO1" Then
+                                            subchild.AppendChild(child1)
+                                        ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "CTP" AndAlso subchild IsNot Nothing Then
+                                            subchild.AppendChild(child1)
+                                        ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "PID" AndAlso subchild IsNot Nothing Then
+                                            subchild.AppendChild(child1)
+                                        ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "PO4" AndAlso subchild IsNot Nothing Then
+                                            subchild.AppendChild(child1)
+                                        ElseIf Split(isiDelimitedName, DELIMITERText)(0) = "SDQ" AndAlso subchild IsNot Nothing Then
+                                            subchild.AppendChild(child1)
+                                        Else
+                                            child.AppendChild(child1)
+                                        End If
+
+                                        'Write Child Element
+                                        If POSITIONFLAGText <> "" Then
+                                            isiDelimitedName = Mid(isiDelimitedName, CInt(POSITIONFLAGText) + 2)
+                                        End If
+
+                                        'get config witch delimiter
+                                        While InStr(isiDelimitedName, DELIMITERText) > 0
+                                            j = j + 1
+                                            LayerChild = isiDelimitedName.Substring(0, InStr(isiDelimitedName, DELIMITERText) - 1)
+                                            isiDelimitedName = isiDelimitedName.Substring(InStr(isiDelimitedName, DELIMITERText) - 1 + DELIMITERText.Length, isiDelimitedName.Length - (InStr(isiDelimitedName, DELIMITERText) - 1 + DELIMITERText.Length))
+                                            child2 = doc.CreateElement("field" & j)
+                                            child1.AppendChild(child2)
+                                            child2.AppendChild(doc.CreateTextNode(LayerChild))
+                                        End While
+                                        ' Whatever follows the last delimiter becomes the
+                                        ' final field, so a line with n delimiters yields
+                                        ' n+1 field elements.
+                                        j = j + 1
+                                        child2 = doc.CreateElement("field" & j)
+                                        child1.AppendChild(child2)
+                                        child2.AppendChild(doc.CreateTextNode(isiDelimitedName))
 
                                     End While
                                     ' The reader must be closed before PindahFile is handed the

@@ -72,8 +72,15 @@ Public Class DocumentTypeTests
         ' A line before the first ST goes under the root, a PID before any PO1 under its ST record;
         ' the last layer's value is shorter than its width; an empty line and one without the
         ' delimiter do not stop the conversion.
-        Assert.Equal(String.Join(Environment.NewLine, "ISA00    ", "PIDKAIN  ", "PO1EA    ", "PIDBENANG", "ISA  "),
-                     File.ReadAllText(Path.Combine(strFolder, "ORD.FLT")))
+        Dim strFlat As String = String.Join(Environment.NewLine, "ISA00    ", "PIDKAIN  ", "PO1EA    ", "PIDBENANG", "ISA  ")
+        Assert.Equal(strFlat, File.ReadAllText(Path.Combine(strFolder, "ORD.FLT")))
+        ' With POSITIONFLAG the tag is its first characters, and the fields follow the delimiter after it.
+        File.WriteAllText(Path.Combine(strFolder, "IN", "ORD", "ORD.TXT"), String.Join(Environment.NewLine, "ISA*00", "HDR*850", "PID*F*KAIN", "PO1*1*EA", "PID*F*BENANG", "", "SE"))
+        File.Delete(Path.Combine(strFolder, "ORD.FLT"))
+        File.WriteAllText(Path.Combine(strFolder, "ORD.CFG"), File.ReadAllText(Path.Combine(strFolder, "ORD.CFG")).Replace("<GROUP>ST</GROUP>", "<POSITION_FLAG>3</POSITION_FLAG><GROUP>HDR</GROUP>"))
+        X2.My.MyProject.Forms.FrmParser.XMLXSL("ORD.CFG")
+        X2.My.MyProject.Forms.FrmParser.Close()
+        Assert.Equal(strFlat, File.ReadAllText(Path.Combine(strFolder, "ORD.FLT")))
     End Sub
 
     <Fact>
