@@ -44,12 +44,13 @@ Public Class CommandModeTests
                       "This relationship detail already exist."},
                      strOut.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.StartsWith("MsgBox: ")).Select(Function(l) l.Substring(8)).ToArray())
         Assert.Equal(1L, Scalar("SELECT count(*) FROM XRelationship WHERE edinumber = 'EDI002' AND aprf = 'BINARY' AND direction = 'S' AND status = 'Pending'"))
-        Assert.Equal(String.Join(vbCrLf, "Non EDI Document", "BINARY", "Partner2", "Pending") & vbCrLf, File.ReadAllText(Path.Combine(strFolder, "EXTREME.LOG")))
+        Dim strPending As String = String.Join(vbCrLf, "Non EDI Document", "BINARY", "Partner2", "Pending") & vbCrLf
+        Assert.Equal(strPending, File.ReadAllText(Path.Combine(strFolder, "EXTREME.LOG")))
         ' Notices and the encryption of a binary relationship are stored.
         Launch(strFolder, "AddDocumentRel Partner2 ""Non EDI Document"" R BINARY 1 K1 S1 True False True """" EXTREME.STA EXTREME.LOG EXTREME.CMD")
         Assert.Equal("1|0|1|K1|S1", Scalar("SELECT mail_notification || '|' || sms_notification || '|' || algo || '|' || key1 || '|' || key2 FROM XRelationship WHERE direction = 'R'"))
         ' Each pending relationship of the APRF ends its record with a line break.
-        Assert.Equal(String.Concat(Enumerable.Repeat(String.Join(vbCrLf, "Non EDI Document", "BINARY", "Partner2", "Pending") & vbCrLf, 2)), File.ReadAllText(Path.Combine(strFolder, "EXTREME.LOG")))
+        Assert.Equal(strPending & strPending, File.ReadAllText(Path.Combine(strFolder, "EXTREME.LOG")))
     End Sub
 
     <Fact>
